@@ -1,0 +1,67 @@
+Partial Class frmReports
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmbField5 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbField4 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbField3 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbField2 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents opt4o As System.Windows.Forms.RadioButton
+    Friend WithEvents opt4a As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents opt1o As System.Windows.Forms.RadioButton
+    Friend WithEvents opt1a As System.Windows.Forms.RadioButton
+    Friend WithEvents dateFrom1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents chk1 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents dateTo1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents chk3 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk4 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk5 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk6 As System.Windows.Forms.CheckBox
+    Friend WithEvents dateFrom2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents chk2 As System.Windows.Forms.CheckBox
+    Friend WithEvents dateTo2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents opt2o As System.Windows.Forms.RadioButton
+    Friend WithEvents opt2a As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents opt3a As System.Windows.Forms.RadioButton
+    Friend WithEvents opt3o As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents opt5a As System.Windows.Forms.RadioButton
+    Friend WithEvents opt5o As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents opt6a As System.Windows.Forms.RadioButton
+    Friend WithEvents opt6o As System.Windows.Forms.RadioButton
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cmbFrom6 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbFrom5 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbFrom4 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbFrom3 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbTo4 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbTo6 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbTo5 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbTo3 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbField1 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents chkAppend As System.Windows.Forms.CheckBox
+    Friend WithEvents optQSa As System.Windows.Forms.RadioButton
+    Friend WithEvents optQSo As System.Windows.Forms.RadioButton
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbFreq As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbProcessOn As System.Windows.Forms.DateTimePicker
+    Public WithEvents chkPreview As System.Windows.Forms.CheckBox
+    Public WithEvents chkprint As System.Windows.Forms.CheckBox
+    Public WithEvents Label17 As System.Windows.Forms.Label
+    Public WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents cmbPrinterName As Infragistics.Win.UltraWinGrid.UltraCombo
+    Public WithEvents Frame4 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbEmpTitles As Infragistics.Win.UltraWinGrid.UltraCombo
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class frmAgentAlert
+    Inherits System.Windows.Forms.Form
+
+End Class
