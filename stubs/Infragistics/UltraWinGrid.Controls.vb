@@ -149,9 +149,76 @@ Namespace Infragistics.Win.UltraWinGrid
             Set(ByVal value As UltraGridRow)
                 If value Is _activeRow Then Return
                 _activeRow = value
+                PushPosition()
                 OnActiveRowChanged()
             End Set
         End Property
+
+        ''' <summary>True when the active row follows (and moves) the form's position in the bound list.</summary>
+        Protected Overridable ReadOnly Property FollowsCurrency As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+
+        Private _currency As CurrencyManager
+        Private _pushing As Boolean
+
+        ''' <summary>Connects to the form's currency manager of the data source.</summary>
+        Private Sub AttachCurrency()
+            DetachCurrency()
+            If Not FollowsCurrency OrElse _dataSource Is Nothing OrElse BindingContext Is Nothing Then Return
+            Dim member As String = _dataMember
+            If TypeOf _dataSource Is DataSet AndAlso member = "" AndAlso TypeOf _list Is DataView Then member = CType(_list, DataView).Table.TableName
+            Try
+                _currency = TryCast(BindingContext(_dataSource, member), CurrencyManager)
+            Catch
+                _currency = Nothing
+            End Try
+            If _currency IsNot Nothing Then AddHandler _currency.PositionChanged, AddressOf Currency_PositionChanged
+        End Sub
+
+        Private Sub DetachCurrency()
+            If _currency IsNot Nothing Then RemoveHandler _currency.PositionChanged, AddressOf Currency_PositionChanged
+            _currency = Nothing
+        End Sub
+
+        ''' <summary>The top-band row standing for the currency manager's current item.</summary>
+        Private Function CurrentRow() As UltraGridRow
+            If _currency Is Nothing OrElse _currency.Position < 0 OrElse _currency.Position >= _currency.Count Then Return Nothing
+            Dim item As Object = _currency.List(_currency.Position)
+            For Each r As UltraGridRow In _rows.List
+                If r.ListObject Is item OrElse Object.Equals(r.ListObject, item) Then Return r
+            Next
+            Return Nothing
+        End Function
+
+        Private Sub Currency_PositionChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If _pushing Then Return
+            Dim row As UltraGridRow = CurrentRow()
+            If row IsNot Nothing Then ActiveRowInternal = row
+        End Sub
+
+        Private Sub PushPosition()
+            If _currency Is Nothing OrElse _activeRow Is Nothing OrElse _activeRow.ParentRow IsNot Nothing Then Return
+            Dim i As Integer = _currency.List.IndexOf(_activeRow.ListObject)
+            If i < 0 OrElse i = _currency.Position Then Return
+            _pushing = True
+            Try
+                _currency.Position = i
+            Catch
+            Finally
+                _pushing = False
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
+            MyBase.OnBindingContextChanged(e)
+            If _dataSource IsNot Nothing Then
+                AttachCurrency()
+                If _activeRow Is Nothing Then _activeRow = CurrentRow()
+            End If
+        End Sub
 
         Protected Overridable Sub OnActiveRowChanged()
         End Sub
@@ -229,6 +296,8 @@ Namespace Infragistics.Win.UltraWinGrid
             _rows = New RowsCollection(Me, band0, Nothing)
             _rows.Load(_list)
             AttachList()
+            AttachCurrency()
+            _activeRow = CurrentRow()
             If _events.IsEnabled(GridEventIds.InitializeLayout) Then
                 RaiseEvent InitializeLayout(Me, New InitializeLayoutEventArgs(_layout))
             End If
@@ -303,6 +372,8 @@ Namespace Infragistics.Win.UltraWinGrid
             Next
             OnDataBound()
             RefreshDisplay()
+            Dim current As UltraGridRow = CurrentRow()
+            If current IsNot Nothing AndAlso current IsNot _activeRow Then ActiveRowInternal = current
         End Sub
 
         ''' <summary>Rows of every band in display order (children under their parent).</summary>
@@ -346,7 +417,10 @@ Namespace Infragistics.Win.UltraWinGrid
         End Function
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-            If disposing Then DetachList()
+            If disposing Then
+                DetachList()
+                DetachCurrency()
+            End If
             MyBase.Dispose(disposing)
         End Sub
     End Class
@@ -408,6 +482,12 @@ Namespace Infragistics.Win.UltraWinGrid
             End Get
         End Property
 
+        Protected Overrides ReadOnly Property FollowsCurrency As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
         Public Property ActiveRow As UltraGridRow
             Get
                 Return ActiveRowInternal
@@ -427,8 +507,10 @@ Namespace Infragistics.Win.UltraWinGrid
             _view.Focus()
         End Sub
 
-        ''' <summary>Deletes the selected rows from the data.</summary>
-        Public Sub DeleteSelectedRows()
+        ''' <summary>Deletes the selected rows from the data, asking first when told to.</summary>
+        Public Sub DeleteSelectedRows(Optional ByVal displayPrompt As Boolean = True)
+            If SelectedRowList.Count = 0 Then Return
+            If displayPrompt AndAlso MessageBox.Show("Delete " & SelectedRowList.Count & " selected row(s)?", "Delete Rows", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
             For Each r As UltraGridRow In New List(Of UltraGridRow)(SelectedRowList)
                 r.Delete()
             Next

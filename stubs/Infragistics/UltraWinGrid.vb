@@ -392,8 +392,29 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Public Property Override As New UltraGridOverride
         Public Property ColHeadersVisible As Boolean = True
+        Public Property HeaderVisible As Boolean
         Public Property UseRowLayout As Boolean
         Public Property Hidden As Boolean
+
+        ''' <summary>Adds a row to the bound table and returns the grid row standing for it.</summary>
+        Public Function AddNew() As UltraGridRow
+            Dim grid As UltraGridBase = _layout.Grid
+            Dim view As DataView = If(grid Is Nothing, Nothing, TryCast(grid.BoundList, DataView))
+            If view Is Nothing OrElse Index <> 0 Then Throw New NotSupportedException("Rows can only be added to a bound table's top band.")
+            Dim drv As DataRowView = view.AddNew()
+            Try
+                drv.EndEdit()
+            Catch
+                ' A row the table refuses as it stands stays pending; its cells are still set.
+            End Try
+            For Each r As UltraGridRow In grid.Rows.List
+                Dim rv = TryCast(r.ListObject, DataRowView)
+                If rv IsNot Nothing AndAlso rv.Row Is drv.Row Then Return r
+            Next
+            Dim added As New UltraGridRow(Me, drv, Nothing, grid.Rows)
+            grid.Rows.List.Add(added)
+            Return added
+        End Function
 
         ''' <summary>The bands whose parent is this band.</summary>
         Friend Function ChildBandList() As List(Of UltraGridBand)
@@ -718,6 +739,11 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Public Sub Activate()
             _row.Activate()
+        End Sub
+
+        ''' <summary>Sets the value (the undo flag is not used here).</summary>
+        Public Sub SetValue(ByVal value As Object, ByVal storeInUndoStatck As Boolean)
+            Me.Value = value
         End Sub
     End Class
 
@@ -1184,13 +1210,52 @@ Namespace Infragistics.Win.UltraWinGrid
             If Grid IsNot Nothing Then Grid.LayoutChanged()
         End Sub
 
-        Public Function GetEnumerator() As IEnumerator(Of UltraGridRow) Implements IEnumerable(Of UltraGridRow).GetEnumerator
-            Return New List(Of UltraGridRow)(_list).GetEnumerator()
+        Public Function GetEnumerator() As RowEnumerator
+            Return New RowEnumerator(_list)
+        End Function
+
+        Private Function GetEnumerator2() As IEnumerator(Of UltraGridRow) Implements IEnumerable(Of UltraGridRow).GetEnumerator
+            Return GetEnumerator()
         End Function
 
         Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
             Return GetEnumerator()
         End Function
+    End Class
+
+    ''' <summary>Walks a snapshot of a rows collection.</summary>
+    Public Class RowEnumerator
+        Implements IEnumerator(Of UltraGridRow)
+        Private ReadOnly _rows As List(Of UltraGridRow)
+        Private _index As Integer = -1
+
+        Friend Sub New(ByVal rows As IEnumerable(Of UltraGridRow))
+            _rows = New List(Of UltraGridRow)(rows)
+        End Sub
+
+        Public ReadOnly Property Current As UltraGridRow Implements IEnumerator(Of UltraGridRow).Current
+            Get
+                Return _rows(_index)
+            End Get
+        End Property
+
+        Private ReadOnly Property Current1 As Object Implements IEnumerator.Current
+            Get
+                Return Current
+            End Get
+        End Property
+
+        Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
+            _index += 1
+            Return _index < _rows.Count
+        End Function
+
+        Public Sub Reset() Implements IEnumerator.Reset
+            _index = -1
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class SelectedRowsCollection
