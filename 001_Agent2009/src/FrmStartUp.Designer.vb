@@ -14,6 +14,7 @@ Partial Class FrmStartUp
     Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
     Friend WithEvents ChkBillDatabase As System.Windows.Forms.CheckBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend Label08, Label09, Label74 As New System.Windows.Forms.Label
     Friend WithEvents optOpenSQL As System.Windows.Forms.RadioButton
     Friend WithEvents optOpenAccess As System.Windows.Forms.RadioButton
     Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl

@@ -115,6 +115,19 @@ Module GenDeclerations
     Public lb_RptErr As Boolean = False
     Public ptSQL As String = ""
     Public ls_ForceAction As Short = -1
+    ' The product this copy is (the set-up wizard and the login set them again).
+    Public gs_ProdCode As String = "AG09E"
+    Public gs_ProdName As String
+    Public gs_ProdFlavor As String = "ENT"
+    Public gs_ProdAppendChars As String = "2009V100"
+    Public gs_Lickey As String = ""
+    Public gvi_NumOfPaidUsers As Integer = 5
+    Public DecimalPlaces As Byte
+    ' gf_OpenFile's choice 2: Agent database files, titled with the caller's caption.
+    Public Const msgOpen As Short = 2
+    Public Enum FileFilterEnum As Short
+        MDB = 2
+    End Enum
 
     ''' <summary>
     ''' Creates Agent.mdb in the application folder as a password-protected Jet 4.0 file (engine

@@ -227,14 +227,11 @@ Module regDeclarations
         Dim val1 As Object
         ' This writes under HKEY_USERS\.DEFAULT, the default profile, not the current user's hive;
         ' gf_GetDBfromReg reads it back only if given a path starting ".DEFAULT\".
-        lngRtn = RegCreateKeyEx(HKEY_USERS, ".DEFAULT\SOFTWARE\BRINOMEX\AG100", 0, "", 0, KEY_ALL_ACCESS, 0, lngKeyHandle, lngRegResult)
         If keyName = "" Then strEntry = "AgentDatabase" Else strEntry = keyName
         val1 = KeyValue
         ' The size in bytes counts the closing null, and ANSI text takes one byte per character:
         ' "AB" is sent as 3.
-        lngRtn = RegSetValueEx(lngKeyHandle, strEntry, 0, REG_SZ, CStr(val1), Len(val1) + 1)
-        RegCloseKey(lngErrStatus)
-        RegCloseKey(lngKeyHandle)
+        Registry.Users.CreateSubKey(".DEFAULT\SOFTWARE\BRINOMEX\AG100").SetValue(strEntry, CStr(val1))
         System.Windows.Forms.Application.DoEvents()
     End Sub
     Public Function gf_GetRegSetting(ByVal AppName As String, ByVal SectionName As String, ByVal KeyName As String, ByVal DefaultValue As String) As String
@@ -295,14 +292,11 @@ Module regDeclarations
         Dim strClass, strKey, strEntry, strValue As String
         Dim val1 As Object
 
-        lngRtn = RegCreateKeyEx(HKEY_CURRENT_USER, BufferString, 0, "", 0, KEY_ALL_ACCESS, 0, lngKeyHandle, lngRegResult)
 
 
         strEntry = TheKey
         val1 = TheKeyValue
-        lngRtn = RegSetValueEx(lngKeyHandle, strEntry, 0, REG_SZ, CStr(val1), Len(val1) + 1)
-        RegCloseKey(HKEY_CURRENT_USER)
-        RegCloseKey(lngKeyHandle)
+        Registry.CurrentUser.CreateSubKey(BufferString).SetValue(strEntry, CStr(val1))
 
     End Sub
 

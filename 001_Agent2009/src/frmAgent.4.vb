@@ -275,7 +275,7 @@ Partial Public Class frmAgent
     End Sub
 
     Private Sub fp_Alerts()
-        Dim AlertDBPath As String = AppPath() & "\AlertDB.mdb"
+        Dim AlertDBPath As String = AppPath & "\AlertDB.mdb"
         Dim objBQAlert As AgentAlertDll2009.clsBQAlert
         Dim sPath As String
 
@@ -287,7 +287,7 @@ Partial Public Class frmAgent
                     If sPath <> "" Then
                         ' The chosen file is moved, not copied, so it no longer exists at its old
                         ' location. The target is known to be absent at this point.
-                        System.IO.File.Move(sPath, AppPath() & "\AlertDB.mdb")
+                        System.IO.File.Move(sPath, AppPath & "\AlertDB.mdb")
                     Else
                         Exit Sub
                     End If

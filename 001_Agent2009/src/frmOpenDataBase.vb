@@ -7,21 +7,21 @@ Imports Infragistics.Win.UltraWinToolbars
 Public Class frmOpenDataBase
     Private fi_formLoadCompleted As Short
     Private ls_TempString As String = ""
-    Private Shared m_vb6FormDefInstance As frmAgent
+    Private Shared m_vb6FormDefInstance As frmOpenDataBase
     Private Shared m_InitializingDefInstance As Boolean
 
-    Public Shared Property DefInstance() As frmAgent
+    Public Shared Property DefInstance() As frmOpenDataBase
         Get
             ' A disposed instance is replaced with a new one, and the initializing flag is True
             ' only while that constructor runs.
             If m_vb6FormDefInstance Is Nothing OrElse m_vb6FormDefInstance.IsDisposed Then
                 m_InitializingDefInstance = True
-                m_vb6FormDefInstance = New frmAgent()
+                m_vb6FormDefInstance = New frmOpenDataBase()
                 m_InitializingDefInstance = False
             End If
             DefInstance = m_vb6FormDefInstance
         End Get
-        Set(ByVal Value As frmAgent)
+        Set(ByVal Value As frmOpenDataBase)
             m_vb6FormDefInstance = Value
         End Set
     End Property
@@ -364,6 +364,7 @@ MyErr:
             Me.Cursor = Cursors.Default
             ' gb_restart is set True only on this path, after the settings are saved.
             gb_restart = True
+            gi_ReturnStatus = True
             Me.Close()
 
         Catch ex As Exception

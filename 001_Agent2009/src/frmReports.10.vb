@@ -7,34 +7,6 @@ Imports BQTimeLock100Net
 Partial Public Class frmReports
     Inherits System.Windows.Forms.Form
 
-#Region "Declaration"
-    Private Const WM_GETMINMAXINFO As Integer = &H24
-    Dim IsSubDir_Reports As Boolean
-    Public daQryName As OleDbDataAdapter
-    Dim BillQuick_StandardFolders() As String
-    Private fs_GotFocusText As String
-    Private lArrayFields2() As String
-    Private lArrayFields() As String
-
-    Friend WithEvents OleDbDataAdapter1 As System.Data.OleDb.OleDbDataAdapter
-    Friend WithEvents cmbField6 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbField5 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbField4 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbField3 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbField2 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents chk6 As System.Windows.Forms.CheckBox
-    Friend WithEvents cmbFrom6 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbFrom5 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbFrom4 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbFrom3 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbTo4 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbTo6 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbTo5 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbTo3 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents cmbField1 As Infragistics.Win.UltraWinGrid.UltraCombo
-    Friend WithEvents lstRepName As System.Windows.Forms.ListBox
-    Friend WithEvents gridFileList As Infragistics.Win.UltraWinGrid.UltraGrid
-#End Region
 
 #Region "Procedures"
     ''' <summary>

@@ -28,7 +28,6 @@ Partial Public Class frmReports
 
     Inherits System.Windows.Forms.Form
 
-    Private Const WM_GETMINMAXINFO As Integer = 36
 
     ''' <summary>
     ''' Builds the Crystal formula fragment for one of the six criteria rows. Rows 1 and 2 are

@@ -32,11 +32,11 @@ Module mdlMain
                         End If
                 End Select
             End If
-            If GetSystemMetrics(SM_REMOTESESSION) <> 0 Then
+            If SystemInformation.TerminalServerSession Then
                 PrevInstance = False
                 Exit Function
             End If
-            If Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length > 1 Then
+            If Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length + gf_MonoInstances() > 1 Then
                 PrevInstance = True
                 Exit Function
             Else
@@ -48,6 +48,15 @@ Module mdlMain
 
         End Try
 
+    End Function
+    ' Under Mono another copy shows as a "mono" process: count those whose command line names this program.
+    Private Function gf_MonoInstances() As Integer
+        For Each p As Process In Process.GetProcesses()
+            Try
+                If p.Id <> Process.GetCurrentProcess.Id AndAlso p.ProcessName.StartsWith("mono") AndAlso File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(Path.GetFileName(Application.ExecutablePath)) Then gf_MonoInstances += 1
+            Catch ex As Exception
+            End Try
+        Next
     End Function
     <STAThread()> _
     Public Sub main()
@@ -70,7 +79,7 @@ Module mdlMain
                 MessageBox.Show("Instance of BillQuick Agent is already running", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            AppPath = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf("\"))
+            AppPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
             Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\BQPear.isl")
             gc_formColor = System.Drawing.Color.Ivory
 
@@ -84,7 +93,7 @@ Module mdlMain
                 Exit Sub
             End If
 
-            AppPath = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf("\"))
+            AppPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
             gsHelpFilePath = AppPath + "\Agent10.chm"
 
             'Setting up for the start of the application then status will be settings

@@ -1288,7 +1288,7 @@ Err_Resume:
         tmpName = Space(80)
         tmpLen = Len(tmpName)
 
-        tmpRes = GetComputerName(tmpName, tmpLen)
+        tmpName = Environment.MachineName & vbNullChar
 
         tmpPos = InStr(tmpName, vbNullChar)
         If tmpPos > 0 Then
