@@ -188,7 +188,7 @@ Partial Public Class frmAgentAlert
             ' These defaults make the date test below false when the file's first table has no
             ' rows, because 1900 is never after 2009.
             Dim dtTmp As Date = CDate("01/01/1900")
-            oDsXml.ReadXml(AppPath() & "\AlertBaseTable.xml")
+            oDsXml.ReadXml(AppPath & "\AlertBaseTable.xml")
             If oDsXml.Tables(0).Rows.Count > 0 Then
                 strLastUpdated = gf_GetRegSetting("AL100", "GENERAL", "XMLLastUpdated", "01/01/2009")
                 dtTmp = oDsXml.Tables(0).Rows(0).Item("generated")
