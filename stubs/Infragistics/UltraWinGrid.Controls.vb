@@ -24,6 +24,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private _list As IList
         Private _initializing As Boolean
         Private _pendingBind As Boolean
+        Private _binding As Boolean
         Private _updateDepth As Integer
         Private _activeRow As UltraGridRow
         Friend ReadOnly SelectedRowList As New List(Of UltraGridRow)
@@ -126,7 +127,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Protected ReadOnly Property IsUpdating As Boolean
             Get
-                Return _updateDepth > 0 OrElse _initializing
+                Return _updateDepth > 0 OrElse _initializing OrElse _binding
             End Get
         End Property
 
@@ -269,6 +270,20 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return
             End If
             _pendingBind = False
+            _binding = True
+            Try
+                BuildModel()
+            Finally
+                _binding = False
+            End Try
+            If _list IsNot Nothing AndAlso _events.IsEnabled(GridEventIds.InitializeLayout) Then
+                RaiseEvent InitializeLayout(Me, New InitializeLayoutEventArgs(_layout))
+            End If
+            OnDataBound()
+            RefreshDisplay()
+        End Sub
+
+        Private Sub BuildModel()
             DetachList()
             _list = ResolveList(_dataSource)
             SelectedRowList.Clear()
@@ -298,11 +313,6 @@ Namespace Infragistics.Win.UltraWinGrid
             AttachList()
             AttachCurrency()
             _activeRow = CurrentRow()
-            If _events.IsEnabled(GridEventIds.InitializeLayout) Then
-                RaiseEvent InitializeLayout(Me, New InitializeLayoutEventArgs(_layout))
-            End If
-            OnDataBound()
-            RefreshDisplay()
         End Sub
 
         Private Shared Function ListItemType(ByVal list As IList) As Type
@@ -527,6 +537,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Friend Sub ShowRow(ByVal row As UltraGridRow)
             Dim i As Integer = _shown.IndexOf(row)
+            If i >= 0 AndAlso i < _view.RowCount AndAlso row.ParentRow IsNot Nothing Then row.ParentRow.Expanded = True
             If i >= 0 AndAlso i < _view.RowCount Then
                 Try
                     _view.FirstDisplayedScrollingRowIndex = i
@@ -581,7 +592,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 _view.RowHeadersVisible = layout.Override.RowSelectors <> DefaultableBoolean.False AndAlso
                     (band0 Is Nothing OrElse band0.Override.RowSelectors <> DefaultableBoolean.False)
                 _view.MultiSelect = layout.Override.SelectTypeRow <> SelectType.Single AndAlso layout.Override.SelectTypeRow <> SelectType.None
-                _view.RowCount = _shown.Count
+                If _view.Columns.Count > 0 Then _view.RowCount = _shown.Count
                 ApplySelectionToView()
             Finally
                 _syncing = False

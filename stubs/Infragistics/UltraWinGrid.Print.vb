@@ -97,6 +97,32 @@ Namespace Infragistics.Win.UltraWinGrid
             e.HasMorePages = _next < _rows.Count
         End Sub
 
+        ''' <summary>Draws every page into a picture (used where no printer is installed).</summary>
+        Friend Function RenderPages() As List(Of Image)
+            Dim landscape As Boolean = True
+            Try
+                landscape = DefaultPageSettings.Landscape
+            Catch
+            End Try
+            Dim size As Size = If(landscape, New Size(1100, 850), New Size(850, 1100))
+            Dim bounds As New Rectangle(Point.Empty, size)
+            Dim margins As Rectangle = Rectangle.Inflate(bounds, -100, -100)
+            Dim pages As New List(Of Image)
+            OnBeginPrint(New PrintEventArgs())
+            Do
+                Dim page As New Bitmap(size.Width, size.Height)
+                Using g As Graphics = Graphics.FromImage(page)
+                    g.Clear(Color.White)
+                    Dim e As New PrintPageEventArgs(g, margins, bounds, DefaultPageSettings)
+                    OnPrintPage(e)
+                    pages.Add(page)
+                    If Not e.HasMorePages OrElse pages.Count >= 500 Then Exit Do
+                End Using
+            Loop
+            OnEndPrint(New PrintEventArgs())
+            Return pages
+        End Function
+
         Private Function DrawSection(ByVal g As Graphics, ByVal section As PageSection, ByVal area As Rectangle, ByVal y As Single, ByVal isFooter As Boolean) As Single
             If section.TextLeft = "" AndAlso section.TextCenter = "" AndAlso section.TextRight = "" Then Return y
             Dim style As FontStyle = If(section.Appearance.FontData.Bold = DefaultableBoolean.True, FontStyle.Bold, FontStyle.Regular)
