@@ -600,6 +600,18 @@ Namespace Infragistics.Win.UltraWinGrid
             _view.Invalidate()
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then
+                _syncing = True
+                Try
+                    _view.RowCount = 0
+                    _view.Columns.Clear()
+                Catch
+                End Try
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
         ''' <summary>The model column shown in a display column for a row (child bands fill by position).</summary>
         Private Function ColumnFor(ByVal row As UltraGridRow, ByVal displayIndex As Integer) As UltraGridColumn
             If displayIndex < 0 OrElse displayIndex >= _view.Columns.Count Then Return Nothing
@@ -669,8 +681,23 @@ Namespace Infragistics.Win.UltraWinGrid
             If EventManager.IsEnabled(GridEventIds.AfterCellUpdate) Then RaiseEvent AfterCellUpdate(Me, New CellEventArgs(row.Cells(column)))
         End Sub
 
+        ''' <summary>True when a change in the stock grid comes from the user, not from the grid itself
+        ''' (it picks a first row on its own when shown).</summary>
+        Private Function ByUser() As Boolean
+            Return _view.ContainsFocus OrElse Control.MouseButtons <> MouseButtons.None
+        End Function
+
         Private Sub View_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
             If _syncing Then Return
+            If Not ByUser() Then
+                _syncing = True
+                Try
+                    ApplySelectionToView()
+                Finally
+                    _syncing = False
+                End Try
+                Return
+            End If
             SelectedRowList.Clear()
             Dim indexes As New List(Of Integer)
             For Each vr As DataGridViewRow In _view.SelectedRows
@@ -686,7 +713,7 @@ Namespace Infragistics.Win.UltraWinGrid
         End Sub
 
         Private Sub View_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If _syncing OrElse _view.CurrentCell Is Nothing Then Return
+            If _syncing OrElse _view.CurrentCell Is Nothing OrElse Not ByUser() Then Return
             Dim i As Integer = _view.CurrentCell.RowIndex
             If i >= 0 AndAlso i < _shown.Count Then
                 _syncing = True
