@@ -16,5 +16,27 @@ Namespace OleDbSupport
         Public Function DatabaseFile(ByVal server As String, ByVal database As String) As String
             Return IO.Path.Combine(ServerFolder(server), database.Trim() & ".db")
         End Function
+
+        ' Database names are not case-sensitive on a server: finds the file of an existing database
+        ' whatever the case it is asked in; Nothing when the server has no such database.
+        Public Function ExistingDatabaseFile(ByVal server As String, ByVal database As String) As String
+            For Each name As String In Databases(server)
+                If String.Equals(name, database.Trim(), StringComparison.OrdinalIgnoreCase) Then Return DatabaseFile(server, name)
+            Next
+            Return Nothing
+        End Function
+
+        ' The names of the databases of a server, sorted.
+        Public Function Databases(ByVal server As String) As List(Of String)
+            Dim names As New List(Of String)
+            Dim folder As String = ServerFolder(server)
+            If IO.Directory.Exists(folder) Then
+                For Each f As String In IO.Directory.GetFiles(folder, "*.db")
+                    names.Add(IO.Path.GetFileNameWithoutExtension(f))
+                Next
+            End If
+            names.Sort(StringComparer.OrdinalIgnoreCase)
+            Return names
+        End Function
     End Module
 End Namespace
