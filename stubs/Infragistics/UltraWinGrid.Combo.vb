@@ -35,7 +35,7 @@ Namespace Infragistics.Win.UltraWinGrid
             AddHandler _edit.TextChanged, AddressOf Edit_TextChanged
             AddHandler _edit.KeyDown, AddressOf Edit_KeyDown
             AddHandler _edit.KeyUp, Sub(s, e) OnKeyUp(e)
-            AddHandler _edit.KeyPress, Sub(s, e) OnKeyPress(e)
+            AddHandler _edit.KeyPress, AddressOf Edit_KeyPress
             AddHandler _edit.Click, Sub(s, e) OnClick(e)
             AddHandler _edit.MouseWheel, Sub(s, e) If _droppedDown AndAlso _popup IsNot Nothing Then _popup.Scroll(If(e.Delta > 0, -3, 3))
             AddHandler _button.MouseDown, Sub(s, e) ToggleDropdown()
@@ -186,8 +186,50 @@ Namespace Infragistics.Win.UltraWinGrid
             RaiseEvent ValueChanged(Me, e)
         End Sub
 
+        Private Sub Edit_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+            _typed = Not Char.IsControl(e.KeyChar)
+            _typedChar = e.KeyChar
+            OnKeyPress(e)
+            ' A drop-down list takes no typing; a letter picks the next row starting with it.
+            If _typed AndAlso _style = UltraComboStyle.DropDownList AndAlso Not e.Handled Then
+                _typed = False
+                Dim rows As List(Of UltraGridRow) = ShownRows()
+                Dim start As Integer = If(_selectedRow Is Nothing, -1, rows.IndexOf(_selectedRow))
+                For i As Integer = 1 To rows.Count
+                    Dim r As UltraGridRow = rows((start + i) Mod rows.Count)
+                    If r.Cells(DisplayColumn()).Text.StartsWith(e.KeyChar.ToString(), StringComparison.OrdinalIgnoreCase) Then
+                        SelectRow(r)
+                        Exit For
+                    End If
+                Next
+                e.Handled = True
+            End If
+        End Sub
+
+        Private _typed As Boolean
+        Private _typedChar As Char
+
         Private Sub Edit_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
             If _settingText Then Return
+            ' Typing at the end completes the text from the first row that starts with it.
+            If _typed AndAlso AutoEdit AndAlso _edit.Text.EndsWith(_typedChar.ToString(), StringComparison.OrdinalIgnoreCase) Then
+                Dim typed As String = _edit.Text
+                Dim col As UltraGridColumn = DisplayColumn()
+                Dim match As UltraGridRow = Nothing
+                If col IsNot Nothing Then match = ShownRows().FirstOrDefault(Function(r) r.Cells(col).Text.StartsWith(typed, StringComparison.OrdinalIgnoreCase))
+                If match IsNot Nothing Then
+                    Dim full As String = match.Cells(col).Text
+                    _settingText = True
+                    Try
+                        _edit.Text = full
+                        _edit.SelectionStart = typed.Length
+                        _edit.SelectionLength = full.Length - typed.Length
+                    Finally
+                        _settingText = False
+                    End Try
+                End If
+            End If
+            _typed = False
             MatchText()
             OnTextChanged(EventArgs.Empty)
         End Sub

@@ -1196,9 +1196,10 @@ Namespace Infragistics.Win.UltraWinGrid
         End Function
 
         Private Sub Collect(ByVal result As List(Of UltraGridRow), ByVal band As UltraGridBand)
+            ' No band given: the rows of every band, each parent before its children.
             For Each r As UltraGridRow In _list
                 If band Is Nothing OrElse r.Band Is band Then result.Add(r)
-                If band IsNot Nothing AndAlso band IsNot r.Band Then
+                If band Is Nothing OrElse band IsNot r.Band Then
                     For Each cb As UltraGridChildBand In r.ChildBands
                         cb.Rows.Collect(result, band)
                     Next
