@@ -112,27 +112,8 @@ Namespace Infragistics.Win
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class FontData
         Public Property Bold As DefaultableBoolean
-        Public Property Italic As DefaultableBoolean
-        Public Property Underline As DefaultableBoolean
         Public Property SizeInPoints As Single
         Public Property Name As String
-
-        ''' <summary>The font these settings give over a base font.</summary>
-        Public Function ToFont(ByVal baseFont As Font) As Font
-            If baseFont Is Nothing Then Return Nothing
-            Dim style As FontStyle = baseFont.Style
-            If Bold = DefaultableBoolean.True Then style = style Or FontStyle.Bold
-            If Bold = DefaultableBoolean.False Then style = style And Not FontStyle.Bold
-            If Italic = DefaultableBoolean.True Then style = style Or FontStyle.Italic
-            If Underline = DefaultableBoolean.True Then style = style Or FontStyle.Underline
-            Dim size As Single = If(SizeInPoints > 0, SizeInPoints, baseFont.SizeInPoints)
-            Dim family As String = If(String.IsNullOrEmpty(Name), baseFont.FontFamily.Name, Name)
-            Try
-                Return New Font(family, size, style)
-            Catch
-                Return baseFont
-            End Try
-        End Function
     End Class
 
     ''' <summary>A bag of look settings; kept, mostly ignored.</summary>
