@@ -123,7 +123,7 @@ Namespace Global.System.Data.OleDb
         Public Shadows Function ExecuteReader(ByVal behavior As CommandBehavior) As OleDbDataReader
             Dim db = Engine("ExecuteReader")
             Try
-                Return New OleDbDataReader(db.Query(Sql(), Values(), behavior), If((behavior And CommandBehavior.CloseConnection) <> 0, m_Connection, Nothing))
+                Return New OleDbDataReader(db.Query(Sql(), Values(), behavior), db, If((behavior And CommandBehavior.CloseConnection) <> 0, m_Connection, Nothing))
             Catch ex As Global.OleDbSupport.DbFailure
                 Throw New OleDbException(ex.Message, ex.Code)
             End Try

@@ -8,14 +8,18 @@ Namespace Global.System.Data.OleDb
 
         Private ReadOnly m_Reader As DbDataReader
         Private ReadOnly m_CloseConnection As OleDbConnection
+        Private ReadOnly m_Database As Global.OleDbSupport.Database
 
-        Friend Sub New(ByVal reader As DbDataReader, ByVal closeConnection As OleDbConnection)
+        Friend Sub New(ByVal reader As DbDataReader, ByVal database As Global.OleDbSupport.Database, ByVal closeConnection As OleDbConnection)
             m_Reader = reader
+            m_Database = database
             m_CloseConnection = closeConnection
         End Sub
 
         Public Overrides Sub Close()
+            If m_Reader.IsClosed Then Return
             m_Reader.Close()
+            m_Database.Checkpoint()
             If m_CloseConnection IsNot Nothing Then m_CloseConnection.Close()
         End Sub
 

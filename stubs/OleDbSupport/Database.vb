@@ -147,6 +147,15 @@ Namespace OleDbSupport
             End Using
         End Sub
 
+        ' Writes what the log holds into the file itself, so that a copy of the file is whole.
+        Public Sub Checkpoint()
+            If m_Sqlite Is Nothing OrElse FilePath Is Nothing Then Return
+            Try
+                Run("PRAGMA wal_checkpoint(PASSIVE)")
+            Catch ex As SqliteException
+            End Try
+        End Sub
+
         Public Function TableExists(ByVal name As String) As Boolean
             Using cmd As New SqliteCommand("SELECT COUNT(*) FROM sqlite_master WHERE type='table' AND name=? COLLATE NOCASE", m_Sqlite)
                 cmd.Parameters.Add(New SqliteParameter With {.Value = name})
@@ -197,10 +206,12 @@ Namespace OleDbSupport
         Public Function Execute(ByVal sql As String, ByVal values As IList(Of Object)) As Integer
             Try
                 Dim n As Integer
-                If RunDdl(sql, n) Then Return n
+                If RunDdl(sql, n) Then Checkpoint() : Return n
                 Using cmd As SqliteCommand = MakeCommand(sql, values)
-                    Return cmd.ExecuteNonQuery()
+                    n = cmd.ExecuteNonQuery()
                 End Using
+                Checkpoint()
+                Return n
             Catch ex As SqliteException
                 Throw Failure(ex)
             End Try

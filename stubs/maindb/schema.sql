@@ -1,12 +1,13 @@
 -- Stand-in for the main billing database the program reads (host of the time cards, employees,
--- clients...): only the tables and columns the program's SQL reads or writes. Yes/No columns hold
--- -1 (Jet) or 1 (SQL Server) for Yes and 0 for No; dates are text 'yyyy-mm-dd hh:mm:ss'.
+-- clients...): only the tables and columns the program's SQL reads or writes, the alert formulas
+-- of AlertBaseTable.xml included. Yes/No columns hold -1 (Jet) or 1 (SQL Server) for Yes, 0 for
+-- No; dates are text 'yyyy-mm-dd hh:mm:ss'.
 -- Create an empty one:  sqlite3 FILE < stubs/maindb/schema.sql
 CREATE TABLE Employee (EmployeeID VARCHAR(15) NOT NULL PRIMARY KEY, EmpFName VARCHAR(30), EmpLName VARCHAR(30),
   EmpMI VARCHAR(5), EmpTitle VARCHAR(50), EmpEmail VARCHAR(100), EmpDepartment VARCHAR(50), EmpManager VARCHAR(15),
   Status VARCHAR(15), IsSub SMALLINT DEFAULT 0, EmpSick FLOAT, EmpVac FLOAT, EmpHol FLOAT, EmpDateHired DATETIME,
   EmpOther1 VARCHAR(50), EmpOther2 VARCHAR(50), EmpOther3 VARCHAR(50), EmpOther4 VARCHAR(50), EmpOther5 VARCHAR(50));
-CREATE TABLE TimeEntry (EmployeeID VARCHAR(15), ActivityID VARCHAR(15), TEDate DATETIME, TEHours FLOAT, AHours FLOAT,
+CREATE TABLE TimeEntry (EmployeeID VARCHAR(15), ProjectID VARCHAR(25), ActivityID VARCHAR(15), TEDate DATETIME, TEHours FLOAT, AHours FLOAT,
   TEBill BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0, TEBillStatus VARCHAR(1),
   TECompTime BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0, TEOT BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0,
   TEXtraWork BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0, TEFlag1 BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0,
@@ -21,6 +22,7 @@ CREATE TABLE EmployeeGroup (EGID VARCHAR(15) NOT NULL PRIMARY KEY, EGName VARCHA
   IsVendorGroup BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0);
 CREATE TABLE EmployeeGroupDetail (EGID VARCHAR(15), EmployeeID VARCHAR(15));
 CREATE TABLE Project (ProjectID VARCHAR(25) NOT NULL PRIMARY KEY, ProjectName VARCHAR(100), EmployeeID VARCHAR(15),
+  ClientID VARCHAR(15), calc_TotalLaborBillAmtWOExtra CURRENCY,
   ProjectStatus VARCHAR(15), ProjectConType VARCHAR(30), ProjectOther1 VARCHAR(50), ProjectOther2 VARCHAR(50),
   ProjectOther3 VARCHAR(50), ProjectOther4 VARCHAR(50), ProjectOther5 VARCHAR(50), ProjectOther6 VARCHAR(50),
   ProjectOther7 VARCHAR(50));
