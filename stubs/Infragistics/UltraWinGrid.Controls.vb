@@ -34,7 +34,8 @@ Namespace Infragistics.Win.UltraWinGrid
         Protected Sub New()
             _layout.Grid = Me
             _selected = New Selected(Me)
-            _rows = New RowsCollection(Me, Nothing, Nothing)
+            _layout.Bands.Add(New UltraGridBand(_layout, 0, "", Nothing, Nothing))
+            _rows = New RowsCollection(Me, _layout.Bands(0), Nothing)
         End Sub
 
         Public ReadOnly Property DisplayLayout As UltraGridLayout
@@ -307,6 +308,11 @@ Namespace Infragistics.Win.UltraWinGrid
                         Next
                     End If
                 End If
+            End If
+            If band0 Is Nothing Then
+                ' Unbound: one empty band, as code may set band options before any data comes.
+                band0 = New UltraGridBand(_layout, 0, "", Nothing, Nothing)
+                _layout.Bands.Add(band0)
             End If
             _rows = New RowsCollection(Me, band0, Nothing)
             _rows.Load(_list)

@@ -428,7 +428,6 @@ Namespace Infragistics.Win.UltraWinGrid
         ''' <summary>Columns in display order (hidden ones included).</summary>
         Friend Function OrderedColumns() As List(Of UltraGridColumn)
             Dim result As New List(Of UltraGridColumn)(_columns)
-            Dim keys As New List(Of Integer)
             result.Sort(Function(a, b)
                             Dim c As Integer = a.Header.VisiblePosition.CompareTo(b.Header.VisiblePosition)
                             If c = 0 Then c = a.Index.CompareTo(b.Index)
