@@ -103,13 +103,13 @@ Module mdlMain
             ls_ConnectStringForReports = ""
             gs_DataProvider = "JET"
             gs_DBpwd = "YOUR_DB_PASSWORD"
-            gs_DBAPpwd = "YOUR_DB_PASSWORD"
+            gs_DBAPpwd = "admin"
             gs_AgentDir = Trim(gf_GetDBfromReg(".DEFAULT\Software\BRINOMEX\AG100\", "AgentDatabase"))
             If gs_AgentDir <> "" Then
                 If ConAG.State <> ConnectionState.Closed Then
                     ConAG.Close()
                 End If
-                ConAG.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gs_AgentDir & ";Jet OLEDB:Database Password=" & "YOUR_DB_PASSWORD"
+                ConAG.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gs_AgentDir & ";Jet OLEDB:Database Password=" & gs_DBAPpwd
             End If
             If gf_GetRegSetting("Load_Wizard", "0") = "0" Then
                 objfrmstartUp = New FrmStartUp
