@@ -183,7 +183,7 @@ Partial Public Class frmAgentAlert
         Dim sCurentId As String
         Dim oRow As DataRow
 
-        sCurentId = cmbAlertType.Value
+        sCurentId = cmbAlertType.Value & ""
 
         ' An empty value means no alert type is chosen; the group and combo states stay as they
         ' are.
@@ -361,6 +361,7 @@ Partial Public Class frmAgentAlert
             ' Moving focus to chkFilter1 makes the control that was being edited push its value to
             ' the row before the edit is ended.
             Me.ActiveControl = chkFilter1
+            For Each b As Binding In AlertCrcyMgr.Bindings : b.WriteValue() : Next ' Mono's EndCurrentEdit does not pull the controls' values
             If Me.ActiveControl.DataBindings.Count > 0 Then
                 Me.ActiveControl.DataBindings.Item(0).BindingManagerBase.EndCurrentEdit()
             End If
