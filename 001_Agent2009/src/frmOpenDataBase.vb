@@ -67,7 +67,7 @@ Public Class frmOpenDataBase
                 If Me.txtServerName.Text = "" Then
                     Me.txtServerName.Text = regDeclarations.gf_GetfromReg("software\BRINOMEX\BQ100", "DataSource")
                 End If
-                Me.chkUseWinAuth.CheckState = regDeclarations.gf_GetRegSetting("UseWinAuth", "")
+                Me.chkUseWinAuth.CheckState = regDeclarations.gf_GetRegSetting("UseWinAuth", "1")
             End If
 
         Catch ex As Exception
