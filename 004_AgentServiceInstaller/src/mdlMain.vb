@@ -61,6 +61,11 @@ Public Module mdlMain
         ' Any quotes the caller gave are stripped and the path is quoted again, so it reaches
         ' installutil as one argument even with spaces.
         If strInstallServicePathandFile <> "" Then strServiceLocation = """" & strInstallServicePathandFile.Replace("""", "") & """"
+        ' installutil reads an argument that begins with "/" (a rooted path under Unix) as a switch,
+        ' so it runs in the service's folder and is given the file name alone.
+        Dim strServiceFile As String = Path.GetFullPath(strServiceLocation.Replace("""", "").Replace("\", Path.DirectorySeparatorChar))
+        oProc.StartInfo.WorkingDirectory = Path.GetDirectoryName(strServiceFile)
+        strServiceLocation = """" & Path.GetFileName(strServiceFile) & """"
         If strInstallOption = "install" Then
             oProc.StartInfo.FileName = Path.Combine(netframeworkpath, "installutil.exe")
             oProc.StartInfo.Arguments = strServiceLocation

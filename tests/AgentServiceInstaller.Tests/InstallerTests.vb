@@ -1,9 +1,10 @@
 Public Class InstallerTests
-    ' Job 28: installutil reports failure for a service file that is not there, and the
-    ' installer turns that exit code into False.
+    ' Job 28: installutil installs the service found in the given file, then uninstalls it.
     <Fact>
-    Public Sub InstallOfAMissingServiceFails()
-        Dim missing As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "AgentService.exe")
-        Assert.False(AgentServiceInstaller.mdlMain.InstallService("install", missing))
+    Public Sub InstallsAndUninstallsTheService()
+        Dim service As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AgentService.exe")
+        Assert.True(AgentServiceInstaller.mdlMain.InstallService("install", service))
+        Assert.True(AgentServiceInstaller.mdlMain.InstallService("uninstall", service))
     End Sub
+
 End Class
