@@ -554,6 +554,8 @@ Err_Resume:
             End If
 
             If dt Is Nothing Then Return False
+            ' Callers searching one field only pass a blank second field; search the first again.
+            If SearchField2 = "" Then SearchField2 = SearchField1
             ' 1. try to search starting on the search field with text
             filterRows = dt.Select(SearchField1 & " Like '" & gf_CleanString(objTextBox.Text) & "*'")
 
