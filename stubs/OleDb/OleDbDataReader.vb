@@ -9,11 +9,23 @@ Namespace Global.System.Data.OleDb
         Private ReadOnly m_Reader As DbDataReader
         Private ReadOnly m_CloseConnection As OleDbConnection
         Private ReadOnly m_Database As Global.OleDbSupport.Database
+        Private ReadOnly m_Names() As String
 
         Friend Sub New(ByVal reader As DbDataReader, ByVal database As Global.OleDbSupport.Database, ByVal closeConnection As OleDbConnection)
             m_Reader = reader
             m_Database = database
             m_CloseConnection = closeConnection
+            ' A column name that two joined tables share comes out as Table.Column, as Jet names it.
+            ReDim m_Names(reader.FieldCount - 1)
+            For i As Integer = 0 To m_Names.Length - 1
+                m_Names(i) = reader.GetName(i)
+            Next
+            Dim names() As String = CType(m_Names.Clone(), String())
+            For i As Integer = 0 To m_Names.Length - 1
+                If Array.FindAll(names, Function(n) String.Equals(n, names(i), StringComparison.OrdinalIgnoreCase)).Length > 1 Then
+                    m_Names(i) = reader.GetSchemaTable().Rows(i)("BaseTableName").ToString() & "." & names(i)
+                End If
+            Next
         End Sub
 
         Public Overrides Sub Close()
@@ -88,13 +100,13 @@ Namespace Global.System.Data.OleDb
 
         Public Overrides Function GetOrdinal(ByVal name As String) As Integer
             For i As Integer = 0 To m_Reader.FieldCount - 1
-                If String.Equals(m_Reader.GetName(i), name, StringComparison.OrdinalIgnoreCase) Then Return i
+                If String.Equals(m_Names(i), name, StringComparison.OrdinalIgnoreCase) Then Return i
             Next
             Throw New IndexOutOfRangeException(name)
         End Function
 
         Public Overrides Function GetName(ByVal ordinal As Integer) As String
-            Return m_Reader.GetName(ordinal)
+            Return m_Names(ordinal)
         End Function
 
         Public Overrides Function GetDataTypeName(ByVal ordinal As Integer) As String

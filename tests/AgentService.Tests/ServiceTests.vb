@@ -74,4 +74,19 @@ Public Class ServiceTests
             Assert.Equal(Now.Date, CDate(New System.Data.OleDb.OleDbCommand("SELECT ProcessOn FROM AutoRunSettings", cn).ExecuteScalar()))
         End Using
     End Sub
+
+    ' Job 27: an active alert whose query finds rows (an employee without an e-mail address) is
+    ' mailed to its addresses.
+    <Fact>
+    Public Sub TickMailsActiveAlert()
+        ServiceDatabases.Exec(m_Db.MainConnect(), "INSERT INTO Employee (EmployeeID, EmpFName, EmpLName, Status) VALUES ('E9', 'No', 'Mail', 'Active')")
+        m_Db.AddMailedAlert(4, "office@example.com")
+        Assert.False(setValues())
+        Call New clsAgentService().tmrTC_Tick(Nothing, Nothing)
+        Dim mails() As String = m_Db.Mails()
+        Assert.Single(mails)
+        Dim text As String = File.ReadAllText(mails(0))
+        Assert.Contains("To: office@example.com", text)
+        Assert.Contains("Rows found", text)
+    End Sub
 End Class
