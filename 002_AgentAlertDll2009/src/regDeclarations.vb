@@ -224,7 +224,7 @@ Module regDeclarations
         Try
             Dim sTemp As String = gf_GetDBfromReg(".DEFAULT\Software\BRINOMEX\AG100", "AgentDatabase")
             If sTemp <> "" And System.IO.File.Exists(sTemp) Then
-                cnReg.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sTemp & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
+                cnReg.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sTemp & ";Jet OLEDB:Database Password=admin" ' the password the program creates Agent.mdb with (gs_DBAPpwd)
             Else
                 ' A missing or empty database path jumps to the Catch and returns defVal.
                 Throw New Exception
