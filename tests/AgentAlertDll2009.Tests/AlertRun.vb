@@ -131,6 +131,11 @@ Friend Class AlertRun
         Application.DoEvents()
     End Sub
 
+    ' Raises a control's own event as the mouse, a key or a click does.
+    Friend Shared Sub Raise(ByVal c As Control, ByVal handler As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
     Private Shared Iterator Function Items(ByVal controls As Control.ControlCollection) As IEnumerable(Of ToolStripItem)
         For Each c As Control In controls
             If TypeOf c Is ToolStrip Then

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Microsoft.Win32
 Imports Infragistics.Win.UltraWinToolbars
 Imports AgentAlertDll2009
@@ -64,6 +63,11 @@ Public Class AlertWindowTests
                     Assert.False(f.grpFilterDate.Enabled)
                     f.cmbOperator.Rows(2).Selected = True
                     f.txtValue.Text = "10"
+                    f.UTabMain.Tabs("RefineanAlert").Selected = True
+                    Assert.True(f.grpFilter3.Enabled AndAlso Not f.grpFilter1.Enabled)
+                    f.chkFilter3.CheckState = CheckState.Checked
+                    f.cmbFilterFrom3.Text = "E1"
+                    AlertRun.Raise(f.cmbFilterFrom3, "OnLeave", EventArgs.Empty)
                     f.UTabMain.Tabs("SendanAlert").Selected = True
                     f.chkOtherEmails.CheckState = CheckState.Checked
                     Assert.True(f.chkAlertEmail.Checked)
@@ -76,8 +80,68 @@ Public Class AlertWindowTests
             Assert.Equal("<", saved("CompFieldOperator"))
             Assert.Equal("10", saved("CompValue"))
             Assert.Equal("hr@example.com", saved("OtherEmailAddresses"))
+            Assert.Equal({"1", "E1", "E1"}, {CStr(Math.Abs(CInt(saved("FilterOn3")))), saved("Filter3a"), saved("Filter3b")})
             Assert.Equal(1, Math.Abs(CInt(saved("HasOtherEmailAlert"))))
             Assert.Equal(1, Math.Abs(CInt(saved("HasEmailAddressAlert"))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ListedAlertIsFoundRunAndDeletedByTheDelKey()
+        Using run As New AlertRun()
+            run.LoadTypes()
+            AlertRun.Exec(run.MainConnect(), "INSERT INTO Employee (EmployeeID, EmpFName, EmpLName, Status) VALUES ('E1', 'Ann', 'Lee', 'Active')")
+            run.AddAlert(4, "AlertName", "Alpha")
+            run.AddAlert(4, "AlertName", "Vacation low", "Active", 0)
+            run.Dialogs.Answer = DialogResult.Yes
+            run.ShowUI(
+                Sub(f)
+                    Assert.Equal(2, f.gdViewAlerts.Rows.Count)
+                    Search(f, "vac")
+                    Assert.Equal("Vacation low", f.gdViewAlerts.ActiveRow.Cells("AlertName").Value)
+                    AlertRun.Click(f, "kRun")
+                    Assert.Equal("Vacation low", Assert.Single(run.AlertWindows()).lblAlertMessage.Text)
+                    f.gdViewAlerts.Focus()
+                    AlertRun.Raise(f.gdViewAlerts, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+                    Assert.Equal(1, f.gdViewAlerts.Rows.Count)
+                    Search(f, "zzz")
+                End Sub)
+            Assert.Equal({"Are you sure you want to delete the selected Alert?", "No matching Alert exists by this Name."}, run.Dialogs.Messages)
+            Assert.Equal("Alpha", AlertRun.Scalar(run.AlertConnect(), "SELECT AlertName FROM AlertDetails"))
+            Assert.Equal(1, CInt(AlertRun.Scalar(run.AlertConnect(), "SELECT COUNT(*) FROM AlertDetails")))
+        End Using
+    End Sub
+
+    ' Save refuses a blank name, a name already used and a missing comparison value, keeping the
+    ' edit open for Cancel, which drops the new alert; and a recipient group with no group picked.
+    <Fact>
+    Public Sub SaveRefusesIncompleteAlertsAndCancelDropsThem()
+        Using run As New AlertRun()
+            run.LoadTypes()
+            run.AddAlert(4, "AlertName", "Alpha")
+            run.ShowUI(
+                Sub(f)
+                    AlertRun.Click(f, "kNew")
+                    f.txtAlertName.Text = ""
+                    AlertRun.Click(f, "kSave")
+                    f.txtAlertName.Text = "Alpha"
+                    AlertRun.Click(f, "kSave")
+                    f.txtAlertName.Text = "Beta"
+                    SelectType(f, 6)
+                    AlertRun.Click(f, "kSave")
+                    AlertRun.Click(f, "kCancel")
+                    Assert.Equal(1, f.gdViewAlerts.Rows.Count)
+                    AlertRun.Click(f, "kNew")
+                    f.txtAlertName.Text = "Beta"
+                    f.UTabMain.Tabs("SendanAlert").Selected = True
+                    f.chkEG.CheckState = CheckState.Checked
+                    AlertRun.Click(f, "kSave")
+                End Sub)
+            Assert.Equal({"Alert Name cannot be left blank, please enter the alert name.",
+                          "The Alert Name you entered already exists, Please enter a different and unique Alert Name.",
+                          "Invalid input in value field...",
+                          "You have selected an Employee Group Alert." & vbCrLf & "Please Select an Employee Group Value From the dropdown."}, run.Dialogs.Messages)
+            Assert.Equal(1, CInt(AlertRun.Scalar(run.AlertConnect(), "SELECT COUNT(*) FROM AlertDetails")))
         End Using
     End Sub
 End Class
