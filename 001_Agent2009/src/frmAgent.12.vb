@@ -172,7 +172,7 @@ Partial Public Class frmAgent
                         ls_Selection = Trim(CStr(.Rows(FirstNo).Item("Q4Field"))) & ""
                         ls_From = Trim(CStr(.Rows(FirstNo).Item("Q4From")))
                         ls_To = Trim(CStr(.Rows(FirstNo).Item("Q4To")))
-                        AndOn = Trim(CStr(.Rows(FirstNo).Item("Q5And")))
+                        AndOn = Trim(CStr(.Rows(FirstNo).Item("Q4And")))
 
                         If (Array.BinarySearch(ArrString, ls_Selection)) < 0 Then
                             ls_From = Trim(ls_From) & ""

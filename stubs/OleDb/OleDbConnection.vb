@@ -113,6 +113,12 @@ Namespace Global.System.Data.OleDb
             Throw New ArgumentException("The schema rowset is not supported by the provider.")
         End Function
 
+        ' GetSchema("Tables"): the same rowset as OleDbSchemaGuid.Tables (column 2 is TABLE_NAME).
+        Public Overrides Function GetSchema(ByVal collectionName As String) As DataTable
+            If String.Equals(collectionName, "Tables", StringComparison.OrdinalIgnoreCase) Then Return Engine("GetSchema").Tables(Nothing)
+            Return MyBase.GetSchema(collectionName)
+        End Function
+
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             If disposing Then Close()
             MyBase.Dispose(disposing)
