@@ -56,7 +56,7 @@ Friend Class Child
     End Property
 
     ''' <summary>
-    ''' Skipped while fp_LoadForm sets the size. A zero result from GetWindow means there is no
+    ''' Skipped while fp_LoadForm sets the size. A zero child count means there is no
     ''' window to refit.
     ''' </summary>
     Private Sub Child_Paint(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
@@ -64,10 +64,10 @@ Friend Class Child
             Dim ret As Integer
             If m_InitializingDefInstance Then Exit Sub
 
-            ret = GetWindow(Me.Handle.ToInt32, 5)
+            ret = Controls.Count ' the child window (user32's GetWindow is not there under Mono)
 
             If ret Then
-                MoveWindow(ret, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width, Me.ClientRectangle.Height, 1)
+                Controls(0).Bounds = Me.ClientRectangle
             End If
 
         Catch ex As Exception
@@ -90,10 +90,10 @@ Friend Class Child
                 Exit Sub
             End If
 
-            ret = GetWindow(Me.Handle.ToInt32(), -1)
+            ret = Controls.Count ' the child window (user32's GetWindow is not there under Mono)
 
             If ret Then
-                MoveWindow(ret, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width, Me.ClientRectangle.Height, 1)
+                Controls(0).Bounds = Me.ClientRectangle
             End If
 
         Catch ex As Exception

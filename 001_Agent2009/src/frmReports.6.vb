@@ -262,7 +262,7 @@ Partial Public Class frmReports
             _dt_QueryFiles.Columns.Add(_dataColumn_FileName)
             _dt_QueryFiles.Columns.Add(_dataColumn_QueryType)
 
-            _dir_SubDirList = Directory.GetDirectories(strReportDir)
+            _dir_SubDirList = Array.ConvertAll(Directory.GetDirectories(strReportDir), Function(d) d.Replace("/", "\"))
 
             For Each sDir In _dir_SubDirList
 

@@ -2,19 +2,24 @@ Imports Agent2009
 
 ' Job 10: report groups and their schedules on the report screen (frmReports, frmReportPanel).
 Public Class ReportTests
-    ' The report screen as the main window's kReports opens it, with Hours.rpt picked in the list.
-    Private Shared Function OpenReports(ByVal run As ProgramRun, ByVal main As frmAgent) As frmReports
+    ' The report screen as the main window's kReports opens it, with Employee\Hours.rpt picked in the
+    ' report folder (one subfolder a kind of report, as the main product ships them).
+    Friend Shared Function OpenReports(ByVal run As ProgramRun, ByVal main As frmAgent, ByVal ParamArray lines() As String) As frmReports
         run.SignedIn()
-        run.AddReportFile("Hours.rpt")
-        run.AddReportFile("Billing.rpt")
+        run.AddReportFile("Employee\Hours.rpt", lines)
+        run.AddReportFile("Employee\Staff.rpt")
         ProgramRun.ClickTool(main, "TB1", "kReports")
         Dim f As frmReports = frmReports.DefInstance
-        Application.DoEvents()
-        f.gridFileList.Rows(1).Selected = True
-        f.gridFileList.ActiveRow = f.gridFileList.Rows(1)
-        Application.DoEvents()
+        Pick(f, "Hours.rpt")
         Return f
     End Function
+
+    Friend Shared Sub Pick(ByVal f As frmReports, ByVal name As String)
+        Dim file As Infragistics.Win.UltraWinGrid.UltraGridRow = f.gridFileList.Rows(0).ChildBands(0).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) r.Cells(0).Text = name)
+        f.gridFileList.ActiveRow = file
+        file.Selected = True
+        Application.DoEvents()
+    End Sub
 
     Private Shared Sub NewGroup(ByVal run As ProgramRun, ByVal f As frmReports, ByVal name As String, ByVal key As String)
         run.WhenShown(Of frmReportPanel)(Sub(p)
@@ -30,7 +35,7 @@ Public Class ReportTests
     Public Sub NewGroupKeepsTheReportAndItsAutoRunSettings()
         Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
             Dim f As frmReports = OpenReports(run, main)
-            Assert.Equal("Hours.rpt", fs_ReportWanted)
+            Assert.Equal("Employee\Hours.rpt", fs_ReportWanted)
             f.chkQueryAutomate.Checked = True
             f.cmbFreq.Text = "Weekly"
             f.cmbProcessOn.Value = Now.Date
@@ -45,11 +50,11 @@ Public Class ReportTests
             f.txtEmailTitles.Text = "Partner"
             NewGroup(run, f, "Weekly hours", "kNew")
             Assert.Equal("Weekly hours", ProgramRun.Scalar(gs_ConnectAgent, "SELECT GroupName FROM ReportGroup"))
-            Assert.Equal("Hours.rpt", ProgramRun.Scalar(gs_ConnectAgent, "SELECT QueryReportName FROM Report WHERE QueryName = 'Weekly hours' AND QueryAutomate <> 0"))
+            Assert.Equal("Employee\Hours.rpt", ProgramRun.Scalar(gs_ConnectAgent, "SELECT QueryReportName FROM Report WHERE QueryName = 'Weekly hours' AND QueryAutomate <> 0"))
             Assert.Equal("2|boss@example.com|OWNERS|KEY|Partner", ProgramRun.RowText(gs_ConnectAgent,
                 "SELECT Frequency, EmailTo, EmailEmpGps, EmailClientGps, EmailEmpLTitles FROM AutoRunSettings WHERE ActionPrint <> 0 AND ActionEmail <> 0 AND ActionEmpGps <> 0 AND ActionClientGps <> 0 AND ActionEmaiLEmplTitle <> 0"))
             Assert.Equal(Now.Date.AddDays(-7), CDate(ProgramRun.Scalar(gs_ConnectAgent, "SELECT ProcessOn FROM AutoRunSettings")))
-            Assert.Equal("Hours.rpt", f.lstRepName.SelectedItem)
+            Assert.Equal("Employee\Hours.rpt", f.lstRepName.SelectedItem)
         End Using
     End Sub
 
@@ -69,7 +74,7 @@ Public Class ReportTests
             f.chkEmail.Checked = True
             f.txtEmailAddresses.Text = "boss@example.com"
             ProgramRun.ClickTool(f, "TB", "kSave")
-            Assert.Contains("Report scheduling settings for Hours.rpt were saved successfully.", run.Dialogs.Messages)
+            Assert.Contains("Report scheduling settings for Employee\Hours.rpt were saved successfully.", run.Dialogs.Messages)
             Assert.Equal("True|Employee ID|E1|E9|False", ProgramRun.RowText(gs_ConnectAgent, "SELECT QueryAutomate, Q3Field, Q3From, Q3To, Q3And FROM Report WHERE Q3On <> 0"))
             Assert.Equal("5|boss@example.com", ProgramRun.RowText(gs_ConnectAgent, "SELECT Frequency, EmailTo FROM AutoRunSettings WHERE ActionEmail <> 0"))
             Assert.Equal(New Date(2030, 2, 28), CDate(ProgramRun.Scalar(gs_ConnectAgent, "SELECT ProcessOn FROM AutoRunSettings")))
@@ -83,7 +88,102 @@ Public Class ReportTests
             NewGroup(run, f, "Weekly hours", "kNew")
             NewGroup(run, f, "Monthly hours", "kSaveAs")
             Assert.Equal(1, CInt(ProgramRun.Scalar(gs_ConnectAgent, "SELECT COUNT(*) FROM ReportGroup WHERE GroupName = 'Monthly hours'")))
-            Assert.Equal(2, CInt(ProgramRun.Scalar(gs_ConnectAgent, "SELECT COUNT(*) FROM Report WHERE QueryReportName = 'Hours.rpt'")))
+            Assert.Equal(2, CInt(ProgramRun.Scalar(gs_ConnectAgent, "SELECT COUNT(*) FROM Report WHERE QueryReportName = 'Employee\Hours.rpt'")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesTheGroupWithItsReportsAndSchedule()
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            Dim f As frmReports = OpenReports(run, main)
+            NewGroup(run, f, "Weekly hours", "kNew")
+            run.Dialogs.Answer = DialogResult.Yes
+            ProgramRun.ClickTool(f, "TB", "kDelete")
+            Assert.Equal(0, CInt(ProgramRun.Scalar(gs_ConnectAgent, "SELECT COUNT(*) FROM ReportGroup")))
+            Assert.Equal(0, CInt(ProgramRun.Scalar(gs_ConnectAgent, "SELECT COUNT(*) FROM Report")))
+            Assert.Equal(0, CInt(ProgramRun.Scalar(gs_ConnectAgent, "SELECT COUNT(*) FROM AutoRunSettings")))
+            Assert.Equal(0, f.lstRepName.Items.Count)
+        End Using
+    End Sub
+
+    ' Reports in subfolders of the report folder are added to and removed from a group.
+    <Fact>
+    Public Sub AddAndRemoveReportsOfAGroup()
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            Dim f As frmReports = OpenReports(run, main)
+            gs_ProdFlavor = "ENT"
+            NewGroup(run, f, "Employee", "kNew")
+            Pick(f, "Staff.rpt")
+            ProgramRun.ClickTool(f, "TB", "kAddReport")
+            Assert.Equal(2, CInt(ProgramRun.Scalar(gs_ConnectAgent, "SELECT COUNT(*) FROM Report WHERE QueryName = 'Employee'")))
+            Assert.Equal(2, f.lstRepName.Items.Count)
+            run.Dialogs.Answer = DialogResult.Yes
+            f.lstRepName.SelectedItem = "Employee\Staff.rpt"
+            ProgramRun.ClickTool(f, "TB", "kRemoveReport")
+            Assert.Equal("Employee\Hours.rpt", ProgramRun.Scalar(gs_ConnectAgent, "SELECT QueryReportName FROM Report"))
+            Assert.Equal(1, f.lstRepName.Items.Count)
+        End Using
+    End Sub
+
+    ' The filter fields offered are those of the report's tables; the values come from the main database.
+    <Fact>
+    Public Sub FilterValuesComeFromTheMainDatabase()
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            ProgramRun.Exec(run.MainConnect(), "INSERT INTO Employee (EmployeeID, EmpFName) VALUES ('E1', 'Ann')")
+            ProgramRun.Exec(run.MainConnect(), "INSERT INTO Employee (EmployeeID, EmpFName) VALUES ('E2', 'Bob')")
+            Dim f As frmReports = OpenReports(run, main)
+            Assert.Contains("Employee ID", CType(f.cmbField3.DataSource, String()))
+            f.cmbField3.Text = "Employee ID"
+            ProgramRun.Run(f, "cmbField3_AfterCloseUp", f.cmbField3, EventArgs.Empty)
+            Assert.True(f.chk3.Checked)
+            Assert.Equal(2, f.cmbFrom3.Rows.Count)
+            Assert.Equal("E2", f.cmbTo3.Rows(1).Cells(0).Text)
+        End Using
+    End Sub
+
+    ' kClear empties the screen; clearing the auto-run setting lets the timer run the groups again today.
+    <Fact>
+    Public Sub ClearAndClearAutoRun()
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            Dim f As frmReports = OpenReports(run, main)
+            f.chk3.Checked = True
+            f.txtEmailAddresses.Text = "boss@example.com"
+            ProgramRun.ClickTool(f, "TB", "kClear")
+            Assert.False(f.chk3.Checked)
+            Assert.Equal("", f.txtEmailAddresses.Text)
+            gp_WritetoReg("LastTmrProcCall", "45000")
+            ProgramRun.Run(f, "lblClearAutoRunSetting_Click", f.lblClearAutoRunSetting, EventArgs.Empty)
+            Assert.Equal("01/01/1900", gf_GetRegSetting("LastTmrProcCall", ""))
+            Assert.Contains("Auto run report setting is cleared.", run.Dialogs.Messages(0))
+        End Using
+    End Sub
+
+    ' A report of a group can run on another Access file or on a database of the SQL-server stand-in.
+    <Fact>
+    Public Sub ReportDatabaseIsAnAccessFileOrAnSqlDatabase()
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            Dim f As frmReports = OpenReports(run, main)
+            NewGroup(run, f, "Weekly hours", "kNew")
+            Dim other As String = Path.Combine(run.Folder, "Other.mdb")
+            File.Copy(run.MainDb, other)
+            f.rbUseAccessDB.Checked = True
+            f.txtDBName.Text = other
+            ProgramRun.Run(f, "ApplyAccess_Click", f.ApplyAccess, EventArgs.Empty)
+            Assert.Equal(other & "|0", ProgramRun.RowText(gs_ConnectAgent, "SELECT DBName, IsBQDB FROM Report"))
+
+            Dim servers As String = Path.Combine(run.Folder, "sql")
+            Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", servers)
+            Directory.CreateDirectory(Path.Combine(servers, "MYSERVER"))
+            File.Copy(run.MainDb, Path.Combine(servers, "MYSERVER", "Company.db"))
+            f.rbUseSQLDB.Checked = True
+            f.txtDBSQLServerName.Text = "MYSERVER"
+            f.txtSQLUserID.Text = "sa"
+            f.txtSQLUserPwd.Text = "pw"
+            ProgramRun.Run(f, "cmbSQLDB_Click", f.cmbSQLDB, EventArgs.Empty)
+            Assert.Contains("Company", f.cmbSQLDB.Items.Cast(Of String)())
+            f.cmbSQLDB.Text = "Company"
+            ProgramRun.Run(f, "cmdApplySQLDB_Click", f.cmdApplySQLDB, EventArgs.Empty)
+            Assert.Equal("Company|3|MYSERVER|sa", ProgramRun.RowText(gs_ConnectAgent, "SELECT DBName, IsBQDB, TRIM(DBSQLServerName), DBSQLUserID FROM Report"))
         End Using
     End Sub
 End Class
