@@ -106,4 +106,21 @@ Public Class ScheduleTests
                             joiner & "({Employee.EmployeeID} >= 'E1' AND {Employee.EmployeeID} <= 'E1')", run.Printed().Replace(vbLf, ""))
         End Using
     End Sub
+
+    ' A report saved on a database of the SQL-server stand-in prints from that database.
+    <Fact>
+    Public Sub ReportOnAnSqlDatabasePrintsFromIt()
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            run.SignedIn()
+            Dim servers As String = Path.Combine(run.Folder, "sql")
+            Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", servers)
+            Directory.CreateDirectory(Path.Combine(servers, "MYSERVER"))
+            File.Copy(run.MainDb, Path.Combine(servers, "MYSERVER", "Company.db"))
+            run.AddReportFile("Hours.rpt")
+            run.AddSchedule("Hours.rpt", 1, Now.Date.AddDays(-1), Now.Date.AddYears(1), print:=-1)
+            ProgramRun.Exec(gs_ConnectAgent, "UPDATE Report SET IsBQDB = 3, DBName = 'Company', DBSQLServerName = 'MYSERVER', DBSQLUserID = 'sa', DBPwd = ?, UsesWinAuth = '0'", DoEncrypt("pw"))
+            ProgramRun.Run(main, "fp_AutoReport")
+            Assert.Contains("Database: MYSERVER / Company (user sa)", run.Printed())
+        End Using
+    End Sub
 End Class
