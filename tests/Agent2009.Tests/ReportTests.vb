@@ -172,7 +172,7 @@ Public Class ReportTests
             Assert.Equal(other & "|0", ProgramRun.RowText(gs_ConnectAgent, "SELECT DBName, IsBQDB FROM Report"))
 
             Dim servers As String = Path.Combine(run.Folder, "sql")
-            Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", servers)
+            Using New EnvSetting("AGENT_SQLSERVER_DIR", servers)
             Directory.CreateDirectory(Path.Combine(servers, "MYSERVER"))
             File.Copy(run.MainDb, Path.Combine(servers, "MYSERVER", "Company.db"))
             f.rbUseSQLDB.Checked = True
@@ -184,6 +184,7 @@ Public Class ReportTests
             f.cmbSQLDB.Text = "Company"
             ProgramRun.Run(f, "cmdApplySQLDB_Click", f.cmdApplySQLDB, EventArgs.Empty)
             Assert.Equal("Company|3|MYSERVER|sa", ProgramRun.RowText(gs_ConnectAgent, "SELECT DBName, IsBQDB, TRIM(DBSQLServerName), DBSQLUserID FROM Report"))
+            End Using
         End Using
     End Sub
 End Class

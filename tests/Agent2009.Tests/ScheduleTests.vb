@@ -113,7 +113,7 @@ Public Class ScheduleTests
         Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
             run.SignedIn()
             Dim servers As String = Path.Combine(run.Folder, "sql")
-            Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", servers)
+            Using New EnvSetting("AGENT_SQLSERVER_DIR", servers)
             Directory.CreateDirectory(Path.Combine(servers, "MYSERVER"))
             File.Copy(run.MainDb, Path.Combine(servers, "MYSERVER", "Company.db"))
             run.AddReportFile("Hours.rpt")
@@ -121,6 +121,7 @@ Public Class ScheduleTests
             ProgramRun.Exec(gs_ConnectAgent, "UPDATE Report SET IsBQDB = 3, DBName = 'Company', DBSQLServerName = 'MYSERVER', DBSQLUserID = 'sa', DBPwd = ?, UsesWinAuth = '0'", DoEncrypt("pw"))
             ProgramRun.Run(main, "fp_AutoReport")
             Assert.Contains("Database: MYSERVER / Company (user sa)", run.Printed())
+            End Using
         End Using
     End Sub
 End Class
