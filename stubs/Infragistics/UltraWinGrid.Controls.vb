@@ -81,6 +81,8 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return _dataSource
             End Get
             Set(ByVal value As Object)
+                ' The same source again keeps the layout (unbound columns and their cell values).
+                If value IsNot Nothing AndAlso value Is _dataSource AndAlso _list IsNot Nothing Then Return
                 _dataSource = value
                 Bind()
             End Set
