@@ -58,6 +58,8 @@ Public Class AlertWindowTests
                     Assert.Equal(8, f.cmbAlertType.Rows.Count)
                     AlertRun.Click(f, "kNew")
                     f.txtAlertName.Text = "Vacation low"
+                    SelectType(f, 4)
+                    Assert.False(f.txtValue.Visible OrElse f.cmbOperator.Visible)
                     SelectType(f, 6)
                     Assert.True(f.txtValue.Visible AndAlso f.cmbOperator.Visible)
                     Assert.False(f.grpFilterDate.Enabled)
@@ -105,6 +107,8 @@ Public Class AlertWindowTests
                     AlertRun.Raise(f.gdViewAlerts, "OnKeyDown", New KeyEventArgs(Keys.Delete))
                     Assert.Equal(1, f.gdViewAlerts.Rows.Count)
                     Search(f, "zzz")
+                    AlertRun.Click(f, "kClose")
+                    Assert.False(f.Visible)
                 End Sub)
             Assert.Equal({"Are you sure you want to delete the selected Alert?", "No matching Alert exists by this Name."}, run.Dialogs.Messages)
             Assert.Equal("Alpha", AlertRun.Scalar(run.AlertConnect(), "SELECT AlertName FROM AlertDetails"))
