@@ -19,6 +19,8 @@ Friend Class AlertRun
     Friend ReadOnly Pickup As String = Path.Combine(Folder, "pickup")
     Friend ReadOnly Dialogs As New ModalAnswers()
     Private Shared ReadOnly Bin As String = AppDomain.CurrentDomain.BaseDirectory
+    ' The last load of the alert types, put back afterwards so a later start of the program loads them.
+    Private ReadOnly m_TypesLoaded As Object = Registry.CurrentUser.CreateSubKey("SOFTWARE\BRINOMEX\AL100\GENERAL").GetValue("XMLLastUpdated")
 
     Friend Sub New()
         Directory.CreateDirectory(Pickup)
@@ -181,5 +183,8 @@ Friend Class AlertRun
         If cnGlobal.State <> ConnectionState.Closed Then cnGlobal.Close()
         If cnAGGlobal.State <> ConnectionState.Closed Then cnAGGlobal.Close()
         Environment.SetEnvironmentVariable("AGENT_MAPI_PICKUP", Nothing)
+        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\BRINOMEX\AL100\GENERAL")
+            If m_TypesLoaded Is Nothing Then k.DeleteValue("XMLLastUpdated", False) Else k.SetValue("XMLLastUpdated", m_TypesLoaded)
+        End Using
     End Sub
 End Class
