@@ -35,7 +35,10 @@ Module mdlStandard
     Public Declare Function DeleteFile Lib "kernel32" Alias "DeleteFileA" (ByVal lpFileName As String) As Integer
     Public Declare Function GetComputerName Lib "kernel32" Alias "GetComputerNameA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
     Public Declare Function GetUserName Lib "advapi32.dll" Alias "GetUserNameA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
-    Public Declare Function CopyFile Lib "kernel32" Alias "CopyFileA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal bFailIfExists As Integer) As Integer
+    ' CopyFile through .NET (kernel32 is not there under Mono): non-zero when the file was copied.
+    Public Function CopyFile(ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal bFailIfExists As Integer) As Integer
+        Try : File.Copy(lpExistingFileName, lpNewFileName, bFailIfExists = 0) : Return 1 : Catch : Return 0 : End Try
+    End Function
 
     Public Structure OPENFILENAME
         Dim lStructSize As Integer
