@@ -193,7 +193,7 @@ Err_gf_CreateNewFile:
         If Err.Number = -2147217897 Then
             IAnswer = MessageBox.Show("Database already exists. Would you like to delete it?", "BillQuick Agent", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
             If IAnswer = DialogResult.Yes Then
-                Call DeleteFile(s_AgentDB)
+                System.IO.File.Delete(s_AgentDB)
                 Resume CreateFile
             Else
                 gs_AgentDir = Trim(gf_OpenFile((msgOpen), "", "Open BillQuick Agent Database"))

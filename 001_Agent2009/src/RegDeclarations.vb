@@ -231,7 +231,9 @@ Module regDeclarations
         val1 = KeyValue
         ' The size in bytes counts the closing null, and ANSI text takes one byte per character:
         ' "AB" is sent as 3.
-        Registry.Users.CreateSubKey(".DEFAULT\SOFTWARE\BRINOMEX\AG100").SetValue(strEntry, CStr(val1))
+        Dim key As RegistryKey = Registry.Users.CreateSubKey(".DEFAULT\SOFTWARE\BRINOMEX\AG100")
+        key.SetValue(strEntry, CStr(val1))
+        key.Close()
         System.Windows.Forms.Application.DoEvents()
     End Sub
     Public Function gf_GetRegSetting(ByVal AppName As String, ByVal SectionName As String, ByVal KeyName As String, ByVal DefaultValue As String) As String
@@ -296,7 +298,9 @@ Module regDeclarations
 
         strEntry = TheKey
         val1 = TheKeyValue
-        Registry.CurrentUser.CreateSubKey(BufferString).SetValue(strEntry, CStr(val1))
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(BufferString)
+        key.SetValue(strEntry, CStr(val1))
+        key.Close()
 
     End Sub
 

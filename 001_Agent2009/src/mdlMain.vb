@@ -292,15 +292,20 @@ Module mdlMain
                 SQL = "SELECT DBName FROM Report;"
                 DaTemp = New OleDbDataAdapter(SQL, ConAG)
                 Cb = New OleDbCommandBuilder(DaTemp)
+                Try
                 DaTemp.Fill(DsTemp, "Report")
                 DaTemp.FillSchema(DsTemp, SchemaType.Source, "Report")
                 DaTemp.MissingSchemaAction = MissingSchemaAction.AddWithKey
                 li_MaxLength = DsTemp.Tables("Report").Columns("DBName").MaxLength
+                Catch ex As OleDbException
+                    ' A Report table older than DBName: the ALTERs below add the columns.
+                    li_MaxLength = -1
+                End Try
                 DaTemp.Dispose()
                 DaTemp = Nothing
                 DsTemp.Dispose()
                 DsTemp = Nothing
-                If Err.Number <> 0 Then
+                If li_MaxLength = -1 Then
                     With Cmd
                         .Connection = ConAG
                         .CommandType = CommandType.Text

@@ -68,7 +68,7 @@ Namespace OleDbSupport
             If provider.StartsWith("Microsoft.Jet", StringComparison.OrdinalIgnoreCase) Then
                 IsJet = True
                 FilePath = LocalPath(Value(d, "Data Source"))
-                If FilePath = "" OrElse Not IO.File.Exists(FilePath) Then Throw New DbFailure(DbFailure.Failed, "Could not find file '" & FilePath & "'.")
+                If FilePath = "" OrElse Not IO.File.Exists(FilePath) Then Throw New DbFailure(DbFailure.Failed, "Could not find file '" & Value(d, "Data Source") & "'.")
                 OpenFile(FilePath)
                 Dim stored As String = Nothing
                 Try
@@ -220,7 +220,7 @@ Namespace OleDbSupport
         Public Shared Function Failure(ByVal ex As SqliteException) As DbFailure
             Dim msg As String = ex.Message
             Dim m As Match = Regex.Match(msg, "no such table: (\S+)")
-            If m.Success Then Return New DbFailure(DbFailure.TableMissing, "The database engine cannot find the input table or query '" & m.Groups(1).Value & "'. Make sure it exists and that its name is spelled correctly.")
+            If m.Success Then Return New DbFailure(DbFailure.TableMissing, "The Microsoft Jet database engine cannot find the input table or query '" & m.Groups(1).Value & "'.  Make sure it exists and that its name is spelled correctly.")
             If msg.Contains("no such column") Then Return New DbFailure(DbFailure.NoValue, "No value given for one or more required parameters. (" & msg & ")")
             If msg.Contains("already exists") OrElse msg.Contains("syntax error") Then Return New DbFailure(DbFailure.SyntaxError, msg)
             Return New DbFailure(DbFailure.Failed, msg)

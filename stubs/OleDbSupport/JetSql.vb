@@ -140,6 +140,8 @@ Namespace OleDbSupport
                     type = "INT"
                 Case "TEXT", "CHAR", "NCHAR", "NVARCHAR", "VARCHAR", "NTEXT", "MEMO", "LONGTEXT"
                     If size = "" AndAlso type <> "VARCHAR" Then type = "TEXT" Else type = "VARCHAR"
+                    ' Jet compares text without regard to case.
+                    size &= " COLLATE NOCASE"
                 Case "BIT", "YESNO", "LOGICAL"
                     ' A Yes/No field is never Null: Null is stored as No.
                     Return name & " BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0"
