@@ -2,7 +2,7 @@ Imports Agent2009
 
 ' The login (frmLogin) against the main database's agent users and SecurityTable passwords. A
 ' login that passes goes on to the licence check, which refuses and Ends the program: the tests
-' stop the job at that refusal (ProgramRun.StopAt) and look at what the login did before it.
+' stop the job at that exit (ProgramRun.StopAtExit) and look at what the login did before it.
 Public Class LoginTests
     Private Const Refusal As String = "The License Key / Company Name could not be validated!"
 
@@ -36,7 +36,7 @@ Public Class LoginTests
     <Fact>
     Public Sub AgentUserLogsOnIsRememberedAndTheLicenceRefuses()
         Using r As ProgramRun = Run()
-            Using r.StopAt(Refusal)
+            Using r.StopAtExit()
                 Assert.True(LogIn("JDOE", "pw", remember:=True).gb_success)
                 Assert.Equal(1, LoggedOn(r, "JDOE"))
                 Assert.Equal("JDOE", gf_GetRegSetting("UserID", ""))
@@ -44,7 +44,7 @@ Public Class LoginTests
                 Assert.Equal("pw", DoDecrypt(gf_GetRegSetting("UserPWD", "")))
                 Assert.Contains(r.Dialogs.Messages, Function(m) m.StartsWith(Refusal))
             End Using
-            Using r.StopAt(Refusal)
+            Using r.StopAtExit()
                 Dim again As New frmLogin
                 again.Show()
                 Assert.True(again.gb_success)
@@ -57,7 +57,7 @@ Public Class LoginTests
     <Fact>
     Public Sub SupervisorLogsOnWithHisPassword()
         Using r As ProgramRun = Run()
-            Using r.StopAt(Refusal)
+            Using r.StopAtExit()
                 Assert.True(LogIn("SUPERVISOR", "boss").gb_success)
                 Assert.Equal(1, LoggedOn(r, "SUPERVISOR"))
                 Assert.Equal("", gf_GetRegSetting("UserPWD", ""))

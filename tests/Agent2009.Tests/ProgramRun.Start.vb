@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Agent2009
 
 ' What the start, wizard and login jobs add to a run: an Agent database of the older layout, and a
@@ -19,36 +18,16 @@ Partial Friend Class ProgramRun
         Return file
     End Function
 
-    ' Answers message boxes as Dialogs does, except that the one holding stopText, once answered,
-    ' raises StoppedAt out of the box: the job goes no further than its own error handling. A
-    ' timer that raised ticks no more, so one timer stops and another answers. Dispose the result
-    ' to stop answering.
-    Friend Function StopAt(ByVal stopText As String) As IDisposable
-        Dialogs.Dispose()
-        Dim answer As New Timer With {.Interval = 50}
-        Dim stopper As New Timer With {.Interval = 50}
-        Dim box As Func(Of Boolean, Form) =
-            Function(stopping) Application.OpenForms.Cast(Of Form)().FirstOrDefault(
-                Function(f) f.Modal AndAlso f.GetType().Name = "MessageBoxForm" AndAlso BoxText(f).Contains(stopText) = stopping)
-        AddHandler answer.Tick, Sub() Close(box(False))
-        AddHandler stopper.Tick, Sub()
-                                     If Close(box(True)) Then Throw New StoppedAt()
-                                 End Sub
-        AddHandler answer.Disposed, Sub() stopper.Dispose()
-        answer.Start()
-        stopper.Start()
-        Return answer
-    End Function
-
-    Private Shared Function BoxText(ByVal f As Form) As String
-        Return CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-    End Function
-
-    Private Function Close(ByVal f As Form) As Boolean
-        If f Is Nothing Then Return False
-        Dialogs.Messages.Add(BoxText(f))
-        f.DialogResult = DialogResult.OK
-        Return True
+    ' The licence refusal calls Application.Exit and then End, which would end the test process.
+    ' A hidden form, opened before the job's forms, refuses that exit by raising StoppedAt out
+    ' of Application.Exit: the job stops in its own error handling. Dispose the result after.
+    Friend Function StopAtExit() As IDisposable
+        Dim sentinel As New Form With {.ShowInTaskbar = False, .Opacity = 0}
+        AddHandler sentinel.FormClosing, Sub(sender As Object, e As FormClosingEventArgs)
+                                             If e.CloseReason = CloseReason.ApplicationExitCall Then Throw New StoppedAt()
+                                         End Sub
+        sentinel.Show()
+        Return sentinel
     End Function
 
     Friend Class StoppedAt
