@@ -589,7 +589,6 @@ Public Class frmAgentMsg
                         smtpClient.Host = smtpserver
                     End If
                     smtpserver = gf_GetRegSetting("SMTPPort", "")
-                    smtpserver = ptSQL
                     If smtpserver <> "" Then
                         smtpClient.Port = smtpserver
                         tport = smtpserver

@@ -1404,7 +1404,7 @@ Err_Resume:
         Dim intFlag As Short
 
         intFlag = 1
-        intSound = CShort(sndPlaySound(sndFile, intFlag))
+        Try : Call New System.Media.SoundPlayer(sndFile).Play() : Catch : End Try ' sndPlaySound (winmm) is Windows-only; it never fails either
 
     End Sub
 

@@ -29,6 +29,49 @@ Public Class NoticeTests
         End Using
     End Sub
 
+    ' Job 8: by network SMTP the notice goes to the server and port of the SMTP settings.
+    <Fact>
+    Public Sub EmailToolUsesSmtpServerAndPort()
+        Using run As New ProgramRun()
+            Dim server As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            server.Start()
+            Dim received As String = ""
+            Dim talk As New Threading.Thread(
+                Sub()
+                    Try
+                    Using c = server.AcceptTcpClient(), r As New StreamReader(c.GetStream()), w As New StreamWriter(c.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                        w.WriteLine("220 ready")
+                        Dim line As String = r.ReadLine()
+                        While line IsNot Nothing AndAlso Not line.StartsWith("QUIT")
+                            received &= line & vbLf
+                            If line = "DATA" Then
+                                w.WriteLine("354 go")
+                                Do
+                                    line = r.ReadLine()
+                                    received &= line & vbLf
+                                Loop Until line = "."
+                            End If
+                            w.WriteLine("250 ok")
+                            line = r.ReadLine()
+                        End While
+                        w.WriteLine("221 bye")
+                    End Using
+                    Catch ex As Exception
+                    End Try
+                End Sub) With {.IsBackground = True}
+            talk.Start()
+            For Each kv As String() In {New String() {"EmailFrom", "agent@example.com"}, New String() {"Authenticate", "True"}, New String() {"SMTPServer", "127.0.0.1"},
+                                       New String() {"SMTPPort", CStr(CType(server.LocalEndpoint, Net.IPEndPoint).Port)}, New String() {"DeliveryMethod", "Network"}, New String() {"UseSSL", "False"}}
+                gp_WritetoReg(kv(0), kv(1))
+            Next
+            ProgramRun.ClickTool(CheckCards(run, "e1@example.com"), "kEmail")
+            talk.Join(5000)
+            server.Stop()
+            Assert.Contains("RCPT TO:<e1@example.com>", received)
+            Assert.Empty(run.Dialogs.Messages)
+        End Using
+    End Sub
+
     ' Job 8: with automatic sending and CC manager on, each check mails at once, until the day's
     ' number of sends (MAXTCEMAILS) is used up.
     <Fact>

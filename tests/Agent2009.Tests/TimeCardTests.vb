@@ -42,12 +42,14 @@ Public Class TimeCardTests
             End While
             f.tmrTC.Enabled = False
             Assert.Equal(1, Daily_AgentMsg.Rows.Count)
+            Assert.Equal(1, frmAgentMsg.DefInstance.DailymsgGrid.Selected.Rows.Count)
             Daily_AgentMsg.Clear()
             ProgramRun.ClickTool(f, "mnuTENotify")
             Assert.Equal(1, Daily_AgentMsg.Rows.Count)
             Daily_AgentMsg.Clear()
             f.MnuTimeCard.PerformClick()
             Assert.Equal(1, Daily_AgentMsg.Rows.Count)
+            Assert.Empty(run.Dialogs.Messages)
         End Using
     End Sub
 
