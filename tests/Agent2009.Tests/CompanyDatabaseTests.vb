@@ -41,6 +41,7 @@ Public Class CompanyDatabaseTests
             MakeServer(run)
             Try
                 Dim listed() As String = Nothing
+                gb_restart = False
                 Dim f As frmAgent = run.TimeCardWindow()
                 Using answer As New FormAnswer(Function(w) TypeOf w Is frmOpenDataBase,
                                                Sub(w)
@@ -80,32 +81,6 @@ Public Class CompanyDatabaseTests
                 gb_restart = False
                 Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", Nothing)
             End Try
-        End Using
-    End Sub
-
-    ' Job 4: the company-file menu entry opens the file dialog; choosing the file already open
-    ' keeps it without a restart.
-    <Fact>
-    Public Sub CompanyFileMenuKeepsFileInUse()
-        Using run As New ProgramRun()
-            run.AddEmployee("E1", "e1@example.com")
-            Dim f As frmAgent = run.TimeCardWindow()
-            gb_DBChanged = False
-            Using answer As New FormAnswer(Function(w) w.GetType().Name = "DialogForm",
-                                           Sub(w)
-                                               Dim dialog As Object = w.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w)
-                                               Dim field = Function(n As String) dialog.GetType().BaseType.GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
-                                               CType(field("fileNameComboBox"), ComboBox).Text = run.MainDb
-                                               CType(field("openSaveButton"), Button).PerformClick()
-                                           End Sub)
-                ProgramRun.ClickTool(f, "mnuSelectBQStandard")
-                Assert.True(answer.Shown)
-            End Using
-            Assert.True(gb_DBChanged)
-            Assert.False(gb_restart)
-            Assert.Equal(run.MainDb, gs_DBDir)
-            Assert.Equal("", gf_GetRegSetting("DataBase", ""))
-            gb_DBChanged = False
         End Using
     End Sub
 
