@@ -293,10 +293,10 @@ Module mdlMain
                 DaTemp = New OleDbDataAdapter(SQL, ConAG)
                 Cb = New OleDbCommandBuilder(DaTemp)
                 Try
-                DaTemp.Fill(DsTemp, "Report")
-                DaTemp.FillSchema(DsTemp, SchemaType.Source, "Report")
-                DaTemp.MissingSchemaAction = MissingSchemaAction.AddWithKey
-                li_MaxLength = DsTemp.Tables("Report").Columns("DBName").MaxLength
+                    DaTemp.Fill(DsTemp, "Report")
+                    DaTemp.FillSchema(DsTemp, SchemaType.Source, "Report")
+                    DaTemp.MissingSchemaAction = MissingSchemaAction.AddWithKey
+                    li_MaxLength = DsTemp.Tables("Report").Columns("DBName").MaxLength
                 Catch ex As OleDbException
                     ' A Report table older than DBName: the ALTERs below add the columns.
                     li_MaxLength = -1
