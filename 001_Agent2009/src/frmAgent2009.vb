@@ -300,13 +300,16 @@ Partial Public Class frmAgent
 
             'Refer Issue#39855
             Dim ltmpService As ServiceController
-            For Each ltmpService In System.ServiceProcess.ServiceController.GetServices()
-                If ltmpService.DisplayName = "Agent2009" Then
-                    tmpService = New ServiceController()
-                    tmpService = ltmpService
-                    Exit For
-                End If
-            Next
+            Try
+                For Each ltmpService In System.ServiceProcess.ServiceController.GetServices()
+                    If ltmpService.DisplayName = "Agent2009" Then
+                        tmpService = New ServiceController()
+                        tmpService = ltmpService
+                        Exit For
+                    End If
+                Next
+            Catch ex As Exception
+            End Try
             If Not IsNothing(tmpService) Then
                 ' Any running service with display name "Agent2009" is stopped whenever this form
                 ' loads, so the application and the service do not work at the same time. Stop()

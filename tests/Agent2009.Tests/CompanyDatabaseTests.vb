@@ -84,6 +84,47 @@ Public Class CompanyDatabaseTests
         End Using
     End Sub
 
+    ' Job 4: OK in the SQL database window restarts the program on the chosen database: the main
+    ' window loads again and its login (closed unanswered) names the new company.
+    <Fact>
+    Public Sub SqlDatabaseOkRestartsIntoTheLoginOfTheNewCompany()
+        Using run As New ProgramRun()
+            run.AddEmployee("E1", "e1@example.com")
+            MakeServer(run)
+            Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(run.Folder, "servers", "SRV", "Acme.db"))
+                c.Open()
+                Call New Mono.Data.Sqlite.SqliteCommand("INSERT INTO Company (CoName) VALUES ('Acme Co')", c).ExecuteNonQuery()
+                Call New Mono.Data.Sqlite.SqliteCommand("INSERT INTO Employee (EmployeeID, Status, IsSub) VALUES ('E1', 'Active', 0)", c).ExecuteNonQuery()
+            End Using
+            gp_SetDBtoRegistry(gs_AgentDir)
+            gp_WritetoReg("Load_Wizard", "1")
+            Try
+                Dim login As String = Nothing
+                Dim f As frmAgent = run.TimeCardWindow()
+                gb_ClickedFromLoginMenu = True
+                Using pick As New FormAnswer(Function(w) TypeOf w Is frmOpenDataBase,
+                                             Sub(w)
+                                                 Dim d As frmOpenDataBase = CType(w, frmOpenDataBase)
+                                                 d.cmbDatabase.Text = ListDatabases(d)(0)
+                                                 d.cmdOk.PerformClick()
+                                             End Sub),
+                      answer As New FormAnswer(Function(w) TypeOf w Is frmLogin,
+                                               Sub(w)
+                                                   login = CType(w, frmLogin).LblLogin.Text
+                                                   w.DialogResult = DialogResult.Cancel
+                                               End Sub)
+                    ProgramRun.ClickTool(f, "mnuBQSQL")
+                End Using
+                Assert.Equal("Company: Acme Co", login)
+                Assert.Contains("Initial Catalog=Acme", cnGlobal.ConnectionString)
+            Finally
+                gb_ClickedFromLoginMenu = False
+                gb_restart = False
+                Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", Nothing)
+            End Try
+        End Using
+    End Sub
+
     ' What decides a switch to another company file: a main database passes, a file that is none
     ' does not.
     <Fact>
