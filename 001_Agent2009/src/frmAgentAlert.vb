@@ -404,10 +404,10 @@ NextID:
                 If sFrequency = "3" Then
 
                     sFrequency = "2"
-                    ' Frequency "3" runs both checks. After the daily pass, sFrequency becomes "2"
-                    ' and control jumps back to label 7819 in the weekly branch, so the weekly
-                    ' result goes to the weekly grid. bShowMsg, sMsg and sMsgStatus keep their
-                    ' daily values across the jump.
+                    bShowMsg = False
+                    ' Frequency "3" runs both checks. After the daily pass, sFrequency becomes "2",
+                    ' bShowMsg is cleared and control jumps back to label 7819 in the weekly
+                    ' branch, so only the weekly check's own result goes to the weekly grid.
                     GoTo 7819
                 End If
             End While

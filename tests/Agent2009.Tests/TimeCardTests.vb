@@ -75,7 +75,7 @@ Public Class TimeCardTests
     End Sub
 
     ' Weekly rules total the last whole week (Monday start) against the sum of the daily hours; a
-    ' rule of both frequencies is checked both ways.
+    ' rule of both frequencies is checked both ways, each tab listing only its own check's finding.
     <Fact>
     Public Sub WeeklyRuleTotalsLastWeekAndBothFrequencies()
         Using run As New ProgramRun()
@@ -85,6 +85,9 @@ Public Class TimeCardTests
             run.AddRule("E1", 2, 0, 8, DayOfWeek.Saturday, DayOfWeek.Sunday)
             run.AddHours("E1", monday, 10)
             run.AddRule("E2", 3, 0, 8)
+            run.AddEmployee("E3", "e3@example.com")
+            run.AddRule("E3", 3, 0, 8)
+            run.AddHours("E3", monday, 56)
             Dim f As frmAgent = run.TimeCardWindow()
             ProgramRun.ClickTool(f, "kTCNotify")
             Dim weekly = frmAgentMsg.DefInstance.WeeklymsgGrid
@@ -92,6 +95,8 @@ Public Class TimeCardTests
             Assert.Equal("Missing for " & monday.ToShortDateString() & " to " & monday.AddDays(6).ToShortDateString(), StatusOf(weekly, "E2"))
             Assert.Equal("Missing for " & Yesterday, StatusOf(frmAgentMsg.DefInstance.DailymsgGrid, "E2"))
             Assert.Null(StatusOf(frmAgentMsg.DefInstance.DailymsgGrid, "E1"))
+            Assert.Equal("Missing for " & Yesterday, StatusOf(frmAgentMsg.DefInstance.DailymsgGrid, "E3"))
+            Assert.Null(StatusOf(weekly, "E3"))
         End Using
     End Sub
 End Class
