@@ -756,6 +756,7 @@ Namespace Infragistics.Win.UltraWinGrid
             If row IsNot Nothing AndAlso EventManager.IsEnabled(GridEventIds.AfterRowActivate) Then RaiseEvent AfterRowActivate(Me, EventArgs.Empty)
         End Sub
 
+        ''' <summary>A selection set by code shows in the view; AfterSelectChange is the user's alone.</summary>
         Protected Overrides Sub OnSelectionChangedByCode()
             Dim was As Boolean = _syncing
             _syncing = True
@@ -764,9 +765,6 @@ Namespace Infragistics.Win.UltraWinGrid
             Finally
                 _syncing = was
             End Try
-            If Not was AndAlso EventManager.IsEnabled(GridEventIds.AfterSelectChange) Then
-                RaiseEvent AfterSelectChange(Me, New AfterSelectChangeEventArgs(GetType(UltraGridRow)))
-            End If
         End Sub
 
         Private Sub ApplySelectionToView()

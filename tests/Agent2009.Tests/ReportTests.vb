@@ -15,9 +15,11 @@ Public Class ReportTests
     End Function
 
     Friend Shared Sub Pick(ByVal f As frmReports, ByVal name As String)
-        Dim file As Infragistics.Win.UltraWinGrid.UltraGridRow = f.gridFileList.Rows(0).ChildBands(0).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) r.Cells(0).Text = name)
+        Dim file As Infragistics.Win.UltraWinGrid.UltraGridRow = f.gridFileList.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().SelectMany(Function(folder) folder.ChildBands(0).Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)()).First(Function(r) r.Cells(0).Text = name)
         f.gridFileList.ActiveRow = file
         file.Selected = True
+        ' The grid tells the screen of a row the user picks.
+        ProgramRun.Run(f, "gridFileList_AfterSelectChange", f.gridFileList, Nothing)
         Application.DoEvents()
     End Sub
 
@@ -122,6 +124,39 @@ Public Class ReportTests
             ProgramRun.ClickTool(f, "TB", "kRemoveReport")
             Assert.Equal("Employee\Hours.rpt", ProgramRun.Scalar(gs_ConnectAgent, "SELECT QueryReportName FROM Report"))
             Assert.Equal(1, f.lstRepName.Items.Count)
+        End Using
+    End Sub
+
+    ' With another database kind chosen, picking a report of the group (or Save As) keeps the group:
+    ' the report is removed from it, and the Access file chosen reaches the report and its preview.
+    <Fact>
+    Public Sub PickedReportKeepsItsGroupForRemoveAndAccessDatabase()
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            run.AddReportFile("Project\Budget.rpt")
+            Dim f As frmReports = OpenReports(run, main)
+            gs_ProdFlavor = "ENT"
+            NewGroup(run, f, "Weekly hours", "kNew")
+            Pick(f, "Budget.rpt")
+            ProgramRun.ClickTool(f, "TB", "kAddReport")
+            ProgramRun.ClickTool(f, "TB", "kSave")
+            Dim other As String = Path.Combine(run.Folder, "Other.mdb")
+            File.Copy(run.MainDb, other)
+            f.rbUseAccessDB.Checked = True
+            f.txtDBName.Text = other
+            f.lstRepName.SelectedItem = "Employee\Hours.rpt"
+            Assert.Equal("Weekly hours", f.cmbQueryName.Text)
+            f.rbUseAccessDB.Checked = True
+            f.txtDBName.Text = other
+            ProgramRun.Run(f, "ApplyAccess_Click", f.ApplyAccess, EventArgs.Empty)
+            Assert.Equal(other & "|0", ProgramRun.RowText(gs_ConnectAgent, "SELECT DBName, IsBQDB FROM Report WHERE QueryReportName = 'Employee\Hours.rpt'"))
+            ProgramRun.ClickTool(f, "TB", "kPreview")
+            Assert.Contains("Table Employee on " & other, Application.OpenForms.OfType(Of Child)().Single().CrystalReportViewer1.Controls(0).Text)
+            run.Dialogs.Answer = DialogResult.Yes
+            f.lstRepName.SelectedItem = "Project\Budget.rpt"
+            ProgramRun.ClickTool(f, "TB", "kRemoveReport")
+            Assert.Equal(0, CInt(ProgramRun.Scalar(gs_ConnectAgent, "SELECT COUNT(*) FROM Report WHERE QueryReportName = 'Project\Budget.rpt'")))
+            NewGroup(run, f, "Monthly hours", "kSaveAs")
+            Assert.Equal("Monthly hours", f.cmbQueryName.Text)
         End Using
     End Sub
 
