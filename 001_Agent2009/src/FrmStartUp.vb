@@ -138,6 +138,9 @@ Partial Public Class FrmStartUp
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        ' Mono sizes the window while it has no caption yet (Text comes after ControlBox = False) and later
+        ' takes the caption off the client area; setting the designed ClientSize again counts the caption.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then ClientSize = ClientSize
     End Sub
 
     'Form overrides dispose to clean up the component list.
