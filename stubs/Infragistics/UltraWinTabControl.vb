@@ -1,7 +1,8 @@
 ' Stand-in for the third-party tab control (namespace Infragistics.Win.UltraWinTabControl), built on a
 ' Control with a ToolStrip of tab buttons (at the top, or on the left for a left orientation) and one
 ' visible page at a time. Shared controls are moved onto the selected tab's page.
-' Appearance and style settings are stored and otherwise ignored.
+' Appearance and style settings are stored and otherwise ignored, but for the wizard style, which
+' shows no tabs.
 Imports Infragistics.Win.UltraWinToolbars
 
 Namespace Infragistics.Win.UltraWinTabControl
@@ -9,6 +10,8 @@ Namespace Infragistics.Win.UltraWinTabControl
     Public Enum UltraTabControlStyle
         PropertyPage
         OneNote
+        ''' <summary>The style the set-up wizard sets (8): its pages without a row of tabs.</summary>
+        Wizard = 8
     End Enum
 
     Public Enum ViewStyle
@@ -115,7 +118,18 @@ Namespace Infragistics.Win.UltraWinTabControl
         Public Property BackColorInternal As Color
         Public Property DrawFilter As Infragistics.Win.IUIElementDrawFilter
         Public Property ImageSize As Size
+        Private _style As UltraTabControlStyle
+
         Public Property Style As UltraTabControlStyle
+            Get
+                Return _style
+            End Get
+            Set(value As UltraTabControlStyle)
+                _style = value
+                PerformLayout()
+            End Set
+        End Property
+
         Public Property ViewStyle As ViewStyle
         Public Property TabLayoutStyle As Infragistics.Win.UltraWinTabs.TabLayoutStyle
         Public Property TextOrientation As Infragistics.Win.UltraWinTabs.TextOrientation
@@ -228,7 +242,8 @@ Namespace Infragistics.Win.UltraWinTabControl
                 area = New Rectangle(w, 0, Math.Max(0, Width - w), Height)
             Else
                 _header.LayoutStyle = ToolStripLayoutStyle.HorizontalStackWithOverflow
-                Dim h As Integer = _header.PreferredSize.Height
+                _header.Visible = _style <> UltraTabControlStyle.Wizard
+                Dim h As Integer = If(_style = UltraTabControlStyle.Wizard, 0, _header.PreferredSize.Height)
                 _header.Bounds = New Rectangle(0, 0, Width, h)
                 area = New Rectangle(0, h, Width, Math.Max(0, Height - h))
             End If
