@@ -118,10 +118,10 @@ Module GenDeclerations
     ' The product this copy is (the set-up wizard and the login set them again).
     Public gs_ProdCode As String = "AG09E"
     Public gs_ProdName As String
-    Public gs_ProdFlavor As String = "ENT"
+    Public gs_ProdFlavor As String
     Public gs_ProdAppendChars As String = "2009V100"
     Public gs_Lickey As String = ""
-    Public gvi_NumOfPaidUsers As Integer = 5
+    Public gvi_NumOfPaidUsers As Integer
     Public DecimalPlaces As Byte
     ' gf_OpenFile's choice 2: Agent database files, titled with the caller's caption.
     Public Const msgOpen As Short = 2

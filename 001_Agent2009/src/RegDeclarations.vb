@@ -229,8 +229,6 @@ Module regDeclarations
         ' gf_GetDBfromReg reads it back only if given a path starting ".DEFAULT\".
         If keyName = "" Then strEntry = "AgentDatabase" Else strEntry = keyName
         val1 = KeyValue
-        ' The size in bytes counts the closing null, and ANSI text takes one byte per character:
-        ' "AB" is sent as 3.
         Dim key As RegistryKey = Registry.Users.CreateSubKey(".DEFAULT\SOFTWARE\BRINOMEX\AG100")
         key.SetValue(strEntry, CStr(val1))
         key.Close()
@@ -293,8 +291,6 @@ Module regDeclarations
         Dim lngRtn, lngKeyHandle, lngRegResult As Integer
         Dim strClass, strKey, strEntry, strValue As String
         Dim val1 As Object
-
-
 
         strEntry = TheKey
         val1 = TheKeyValue

@@ -37,7 +37,12 @@ Module mdlStandard
     Public Declare Function GetUserName Lib "advapi32.dll" Alias "GetUserNameA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
     ' CopyFile through .NET (kernel32 is not there under Mono): non-zero when the file was copied.
     Public Function CopyFile(ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal bFailIfExists As Integer) As Integer
-        Try : File.Copy(lpExistingFileName, lpNewFileName, bFailIfExists = 0) : Return 1 : Catch : Return 0 : End Try
+        Try
+            File.Copy(lpExistingFileName, lpNewFileName, bFailIfExists = 0)
+            Return 1
+        Catch ex As Exception
+            Return 0
+        End Try
     End Function
 
     Public Structure OPENFILENAME
@@ -1404,7 +1409,11 @@ Err_Resume:
         Dim intFlag As Short
 
         intFlag = 1
-        Try : Call New System.Media.SoundPlayer(sndFile).Play() : Catch : End Try ' sndPlaySound (winmm) is Windows-only; it never fails either
+        ' sndPlaySound (winmm) is Windows-only; like it, a sound that cannot play is passed over.
+        Try
+            Call New System.Media.SoundPlayer(sndFile).Play()
+        Catch ex As Exception
+        End Try
 
     End Sub
 

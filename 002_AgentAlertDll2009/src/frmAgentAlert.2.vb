@@ -361,7 +361,10 @@ Partial Public Class frmAgentAlert
             ' Moving focus to chkFilter1 makes the control that was being edited push its value to
             ' the row before the edit is ended.
             Me.ActiveControl = chkFilter1
-            For Each b As Binding In AlertCrcyMgr.Bindings : b.WriteValue() : Next ' Mono's EndCurrentEdit does not pull the controls' values
+            ' Mono's EndCurrentEdit does not pull the controls' values.
+            For Each b As Binding In AlertCrcyMgr.Bindings
+                b.WriteValue()
+            Next
             If Me.ActiveControl.DataBindings.Count > 0 Then
                 Me.ActiveControl.DataBindings.Item(0).BindingManagerBase.EndCurrentEdit()
             End If

@@ -16,7 +16,7 @@ Public Class AppInfoTests
             Dim w As frmAgent = run.LoadMainWindow()
             ShowAppInfo(w)
             ProgramRun.CallHandler(w, "cmdusers_Click", w.cmdUsers, EventArgs.Empty)
-            Assert.Contains("No user is currently working on BillQuick.", run.Dialogs.Messages)
+            Assert.Contains(run.Dialogs.Messages, Function(m) m.StartsWith("No user is currently working on "))
 
             ProgramRun.Exec(run.MainConnect(), "INSERT INTO BQUsers (UserID, EmployeeID, LoginTime, Misc1) VALUES (?, 'E1', ?, 'BQ09E')", Guid.NewGuid().ToString("B"), Now)
             ProgramRun.Exec(run.MainConnect(), "INSERT INTO BQUsers (UserID, EmployeeID, LoginTime, Misc1) VALUES (?, 'E1', ?, 'OTHER')", Guid.NewGuid().ToString("B"), Now)

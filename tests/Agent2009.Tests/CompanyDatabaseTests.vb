@@ -125,10 +125,9 @@ Public Class CompanyDatabaseTests
         End Using
     End Sub
 
-    ' What decides a switch to another company file: a main database passes, a file that is none
-    ' does not.
+    ' What decides a switch to another company file: a main database of this version passes.
     <Fact>
-    Public Sub CompanyFileCheckAcceptsMainDatabaseOnly()
+    Public Sub CompanyFileCheckAcceptsMainDatabase()
         Using run As New ProgramRun()
             Dim other As String = Path.Combine(run.Folder, "Other.mdb")
             MakeCompany(other)

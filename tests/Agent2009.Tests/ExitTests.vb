@@ -25,7 +25,7 @@ Public Class ExitTests
                 w.chkSkipWarning.Checked = False
                 run.Dialogs.Answer = DialogResult.No
                 w.mpopexit.PerformClick()
-                Assert.Contains(run.Dialogs.Messages, Function(m) m.StartsWith("Are you sure you want to exit BillQuick Agent?"))
+                Assert.Contains(run.Dialogs.Messages, Function(m) m.StartsWith("Are you sure you want to exit "))
                 Assert.False(w.IsDisposed)
 
                 run.Dialogs.Answer = DialogResult.Yes

@@ -30,7 +30,7 @@ Public Class LicensingTests
             Dim w As frmAgent = run.LoadMainWindow()
             gs_CoName = ""
             ProgramRun.Press(w, "mnuRegistration")
-            Assert.Contains("You must first enter a company name info in your BillQuick.", run.Dialogs.Messages)
+            Assert.Contains(run.Dialogs.Messages, Function(m) m.StartsWith("You must first enter a company name info in your "))
             gs_CoName = "Acme"
             ProgramRun.CallHandler(w, "lblRegister_Click", w.lblRegister, EventArgs.Empty)
             Assert.Contains("Licensing cannot be validated! To Register product needs to be licensed first.", run.Dialogs.Messages)

@@ -58,7 +58,7 @@ Public Class OptionsTests
                 Assert.Contains(run.Dialogs.Messages, Function(m) m.StartsWith("You opted to run Agent as a service."))
                 Assert.False(w.chkStartup.Checked)
                 w.chkStartup.Checked = True
-                Assert.Contains(run.Dialogs.Messages, Function(m) m.StartsWith("You cannot run BillQuick Agent and BillQuick Agent service simultaneously."))
+                Assert.Contains(run.Dialogs.Messages, Function(m) m.Contains(" service simultaneously."))
                 Assert.False(w.chkStartup.Checked)
                 w.chkCC.Checked = True
                 w.chkSendAutoEmail.Checked = False

@@ -9,6 +9,8 @@ Imports Agent2009
 Partial Friend Class ProgramRun
     Implements IDisposable
 
+    ' The registry key of the maker's products, under which the older version and the main product keep settings.
+    Friend Const MakerKey As String = "Software\BRINOMEX\"
     Friend ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "agent-" & Guid.NewGuid().ToString("N"))
     Friend ReadOnly MainDb As String = Path.Combine(Folder, "Company.mdb")
     Friend ReadOnly Pickup As String = Path.Combine(Folder, "pickup")

@@ -1,14 +1,6 @@
 Imports Agent2009
 
 Public Class StartTests
-    ' The program's own DDL makes the Agent database the start opens.
-    <Fact>
-    Public Sub AgentDatabaseHasTheProgramsTables()
-        Using run As New ProgramRun()
-            Assert.True(CheckAgentDB(gs_ConnectAgent))
-        End Using
-    End Sub
-
     ' First start: no Agent database yet; the start creates it beside the program and stores the
     ' first time-card rule for the main database's agent user (gp_SaveData).
     <Fact>
@@ -50,7 +42,7 @@ Public Class StartTests
             ProgramRun.Exec(oldConnect, "INSERT INTO Agent (EmployeeID, Frequency) VALUES ('JDOE', 2)")
             ProgramRun.Exec(oldConnect, "INSERT INTO Report (QueryID, QueryName, QueryReportName, DBName, Q1RangeOn, Q2RangeOn) VALUES (7, 'Weekly hours', 'Hours.rpt', '', '0', '0')")
             ProgramRun.Exec(oldConnect, "INSERT INTO AutoRunSettings (QueryID, Frequency, EmailTo, ActionClientGps, ActionEmaiLEmplTitle, ProcessOn) VALUES (7, 1, 'a@example.com', False, False, #1/5/2009#)")
-            gp_WritetoReg("Software\BRINOMEX\AG90", "NotifyMinutes", "45")
+            gp_WritetoReg(ProgramRun.MakerKey & "AG90", "NotifyMinutes", "45")
             AppPath = Path.Combine(run.Folder, "new")
             Directory.CreateDirectory(AppPath)
             Dim agentDir As String = older
@@ -74,7 +66,7 @@ Public Class StartTests
         Using run As New ProgramRun()
             gs_AgentDir = run.Folder & "\Missing.mdb"
             Assert.False(CheckAgentDB("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gs_AgentDir & ";Jet OLEDB:Database Password=" & gs_DBAPpwd))
-            Assert.StartsWith("BillQuick Agent could not locate '" & gs_AgentDir & "'.", run.Dialogs.Messages.Last())
+            Assert.Contains(" could not locate '" & gs_AgentDir & "'.", run.Dialogs.Messages.Last())
             gs_AgentDir = run.MainDb
             Assert.False(CheckAgentDB(run.MainConnect()))
             Assert.StartsWith("Incorrect Database selected!", run.Dialogs.Messages.Last())

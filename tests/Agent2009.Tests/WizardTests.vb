@@ -7,7 +7,7 @@ Public Class WizardTests
         ProgramRun.Exec(r.MainConnect(), "INSERT INTO WebUsers (EmployeeID, Misc1) VALUES ('JDOE', 'AG09E')")
         ProgramRun.Exec(r.MainConnect(), "INSERT INTO Company (CoName) VALUES ('Test Co')")
         ' The main product's own setting, which "Automatically detect" reads.
-        gp_WritetoReg("Software\BRINOMEX\BQ100", "Database", r.MainDb)
+        gp_WritetoReg(ProgramRun.MakerKey & "BQ100", "Database", r.MainDb)
         gp_SetDBtoRegistry(gs_AgentDir)
         Return r
     End Function

@@ -12,6 +12,8 @@ Imports AgentAlertDll2009
 Friend Class AlertRun
     Implements IDisposable
 
+    ' Where the program records its Agent database, which the library reads.
+    Friend Const AgentKey As String = ".DEFAULT\Software\BRINOMEX\AG100"
     Friend ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "agentalert-" & Guid.NewGuid().ToString("N"))
     Friend ReadOnly MainDb As String = Path.Combine(Folder, "Company.mdb")
     Friend ReadOnly AgentDb As String = Path.Combine(Folder, "Agent.mdb")
@@ -20,7 +22,7 @@ Friend Class AlertRun
     Friend ReadOnly Dialogs As New ModalAnswers()
     Private Shared ReadOnly Bin As String = AppDomain.CurrentDomain.BaseDirectory
     ' The last load of the alert types, put back afterwards so a later start of the program loads them.
-    Private ReadOnly m_TypesLoaded As Object = Registry.CurrentUser.CreateSubKey("SOFTWARE\BRINOMEX\AL100\GENERAL").GetValue("XMLLastUpdated")
+    Private ReadOnly m_TypesLoaded As String = gf_GetRegSetting("AL100", "GENERAL", "XMLLastUpdated", "01/01/2009")
 
     Friend Sub New()
         Directory.CreateDirectory(Pickup)
@@ -38,7 +40,7 @@ Friend Class AlertRun
                                    New String() {"Authentication", "Anonymous"}, New String() {"UseSSL", "False"}}
             Exec(AgentConnect(), "INSERT INTO AGSTable (ParamName, ParamValue) VALUES (?, ?)", kv(0), kv(1))
         Next
-        Registry.Users.CreateSubKey(".DEFAULT\Software\BRINOMEX\AG100").SetValue("AgentDatabase", AgentDb)
+        Registry.Users.CreateSubKey(AgentKey).SetValue("AgentDatabase", AgentDb)
         Environment.SetEnvironmentVariable("AGENT_MAPI_PICKUP", Pickup)
         clsBQAlert.pDataProvider = "JET"
         clsBQAlert.pConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MainDb & ";Jet OLEDB:Database Password="
@@ -183,8 +185,6 @@ Friend Class AlertRun
         If cnGlobal.State <> ConnectionState.Closed Then cnGlobal.Close()
         If cnAGGlobal.State <> ConnectionState.Closed Then cnAGGlobal.Close()
         Environment.SetEnvironmentVariable("AGENT_MAPI_PICKUP", Nothing)
-        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\BRINOMEX\AL100\GENERAL")
-            If m_TypesLoaded Is Nothing Then k.DeleteValue("XMLLastUpdated", False) Else k.SetValue("XMLLastUpdated", m_TypesLoaded)
-        End Using
+        gf_SaveRegSetting("AL100", "GENERAL", "XMLLastUpdated", m_TypesLoaded)
     End Sub
 End Class

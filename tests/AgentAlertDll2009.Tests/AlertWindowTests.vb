@@ -1,13 +1,10 @@
-Imports Microsoft.Win32
 Imports Infragistics.Win.UltraWinToolbars
 Imports AgentAlertDll2009
 
 ' Job 22: the alert set-up window as 001's fp_Alerts opens it (clsBQAlert.ShowUI).
 Public Class AlertWindowTests
-    Private Const General As String = "SOFTWARE\BRINOMEX\AL100\GENERAL"
-
     Private Shared Sub SetTypesLoadedOn(ByVal day As String)
-        Registry.CurrentUser.CreateSubKey(General).SetValue("XMLLastUpdated", day)
+        gf_SaveRegSetting("AL100", "GENERAL", "XMLLastUpdated", day)
     End Sub
 
     ' The window's own loading of the alert types (its Load runs it from Application.StartupPath,
@@ -34,7 +31,7 @@ Public Class AlertWindowTests
             SetTypesLoadedOn("01/01/2009")
             LoadTypes()
             Assert.Equal(8, TypeCount(run))
-            Assert.Equal(Date.Today, CDate(Registry.CurrentUser.OpenSubKey(General).GetValue("XMLLastUpdated")))
+            Assert.Equal(Date.Today, CDate(gf_GetRegSetting("AL100", "GENERAL", "XMLLastUpdated", "")))
             Assert.Empty(run.Dialogs.Messages)
         End Using
     End Sub
