@@ -242,8 +242,9 @@ Namespace Infragistics.Win.UltraWinTabControl
                 area = New Rectangle(w, 0, Math.Max(0, Width - w), Height)
             Else
                 _header.LayoutStyle = ToolStripLayoutStyle.HorizontalStackWithOverflow
-                _header.Visible = _style <> UltraTabControlStyle.Wizard
-                Dim h As Integer = If(_style = UltraTabControlStyle.Wizard, 0, _header.PreferredSize.Height)
+                Dim tabs As Boolean = _style <> UltraTabControlStyle.Wizard
+                _header.Visible = tabs
+                Dim h As Integer = If(tabs, _header.PreferredSize.Height, 0)
                 _header.Bounds = New Rectangle(0, 0, Width, h)
                 area = New Rectangle(0, h, Width, Math.Max(0, Height - h))
             End If

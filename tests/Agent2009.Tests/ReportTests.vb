@@ -145,6 +145,7 @@ Public Class ReportTests
             f.txtDBName.Text = other
             f.lstRepName.SelectedItem = "Employee\Hours.rpt"
             Assert.Equal("Weekly hours", f.cmbQueryName.Text)
+            ' The pick loaded the report's stored database; the Access file is chosen again for it.
             f.rbUseAccessDB.Checked = True
             f.txtDBName.Text = other
             ProgramRun.Run(f, "ApplyAccess_Click", f.ApplyAccess, EventArgs.Empty)
