@@ -48,9 +48,10 @@ Partial Public Class frmAgent
 
             Dim objOpenDataBase As New frmOpenDataBase
             objOpenDataBase.ShowDialog()
-            ' gb_restart is set by the dialog. When it is set, main() reruns with gb_settings
-            ' True, and DoEvents lets the dialog finish closing first.
+            ' gb_restart is set by the dialog's OK. When it is set, it is cleared and main() reruns
+            ' with gb_settings True, and DoEvents lets the dialog finish closing first.
             If gb_restart Then
+                gb_restart = False
                 gb_settings = True
                 Application.DoEvents()
                 main()

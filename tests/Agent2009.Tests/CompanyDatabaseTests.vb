@@ -117,9 +117,18 @@ Public Class CompanyDatabaseTests
                 End Using
                 Assert.Equal("Company: Acme Co", login)
                 Assert.Contains("Initial Catalog=Acme", cnGlobal.ConnectionString)
+                ' After the switch, Cancel in the same window changes nothing and shows no login.
+                Using cancel As New FormAnswer(Function(w) TypeOf w Is frmOpenDataBase,
+                                               Sub(w) CType(w, frmOpenDataBase).cmdCancel.PerformClick()),
+                      again As New FormAnswer(Function(w) TypeOf w Is frmLogin,
+                                              Sub(w) w.DialogResult = DialogResult.Cancel)
+                    ProgramRun.ClickTool(f, "mnuBQSQL")
+                    Assert.True(cancel.Shown)
+                    Assert.False(again.Shown)
+                End Using
+                Assert.Contains("Initial Catalog=Acme", cnGlobal.ConnectionString)
             Finally
                 gb_ClickedFromLoginMenu = False
-                gb_restart = False
                 Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", Nothing)
             End Try
         End Using
