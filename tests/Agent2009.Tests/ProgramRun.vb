@@ -50,9 +50,11 @@ Partial Friend Class ProgramRun
         cnGlobal.ConnectionString = gs_ConnectString
     End Sub
 
-    ' Mail by SMTP into the pickup folder, through the program's own settings.
+    ' Mail by SMTP into the pickup folder, through the program's own settings; SMTP is chosen as the
+    ' Options' SMTP button chooses it (an earlier test may have left MAPI).
     Friend Sub MailIntoPickup()
-        For Each kv As String() In {New String() {"EmailFrom", "agent@example.com"}, New String() {"Authenticate", "True"},
+        gs_EmailUsing = "SMTP"
+        For Each kv As String() In {New String() {"EmailUsing", "SMTP"}, New String() {"EmailFrom", "agent@example.com"}, New String() {"Authenticate", "True"},
                                    New String() {"DeliveryMethod", "Specified Pickup Directory"}, New String() {"PickupDirectory", Pickup},
                                    New String() {"Authentication", "Anonymous"}, New String() {"UseSSL", "False"}}
             gp_WritetoReg(kv(0), kv(1))
