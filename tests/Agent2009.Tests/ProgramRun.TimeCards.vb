@@ -124,8 +124,10 @@ Friend Class FormAnswer
 
     Private Sub m_Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
         If Shown Then Return
+        ' A Load handler that calls DoEvents runs this timer before it has loaded its data: the form
+        ' is answered once Mono's Form.IsLoaded says that its Load has returned.
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If f.Visible AndAlso m_Match(f) Then
+            If f.Visible AndAlso m_Match(f) AndAlso CBool(GetType(Form).GetProperty("IsLoaded", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)) Then
                 Shown = True
                 m_Timer.Stop()
                 m_Act(f)
