@@ -389,6 +389,8 @@ Partial Public Class FrmStartUp
                             End If
                         Else
                             gs_AgentDir = ""
+                            gp_SetDBtoRegistry(gs_AgentDir, "")
+                            ConAG.Close()
                         End If
                     End If
 
@@ -490,6 +492,7 @@ Partial Public Class FrmStartUp
                     Loop
                     xcmd = Nothing
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Finally
                     If dr IsNot Nothing Then
                         dr.Close()
