@@ -426,9 +426,7 @@ Partial Public Class FrmStartUp
                                 chkDaily.Checked = True
                                 chkWeekly.Checked = True
                         End Select
-                        ' Only the grace columns are checked for null. A null in a later column
-                        ' throws, the inner catch ends the loop, and the remaining fields keep
-                        ' their previous text.
+                        ' A null grace, day or hours column is read as 0.
                         If IsDBNull(MyDR("DailyGrace")) Then
                             txtDailyGrace.Text = "0"
                         Else
@@ -441,30 +439,31 @@ Partial Public Class FrmStartUp
                             txtWeeklyGrace.Text = CStr(MyDR("WeeklyGrace"))
                         End If
 
-                        chkDaySun.CheckState = CType(MyDR("wdSunday"), System.Windows.Forms.CheckState)
-                        txtSunHrs.Text = CStr(MyDR("HrsOnSun"))
+                        chkDaySun.CheckState = CType(fp_DBValue(MyDR("wdSunday")), System.Windows.Forms.CheckState)
+                        txtSunHrs.Text = CStr(fp_DBValue(MyDR("HrsOnSun")))
 
-                        chkDayMon.CheckState = CType(MyDR("wdMonday"), System.Windows.Forms.CheckState)
-                        txtMonHrs.Text = CStr(MyDR("HrsOnMon"))
+                        chkDayMon.CheckState = CType(fp_DBValue(MyDR("wdMonday")), System.Windows.Forms.CheckState)
+                        txtMonHrs.Text = CStr(fp_DBValue(MyDR("HrsOnMon")))
 
-                        chkDayTue.CheckState = CType(MyDR("wdTuesday"), System.Windows.Forms.CheckState)
-                        txtTueHrs.Text = CStr(MyDR("HrsOnTue"))
+                        chkDayTue.CheckState = CType(fp_DBValue(MyDR("wdTuesday")), System.Windows.Forms.CheckState)
+                        txtTueHrs.Text = CStr(fp_DBValue(MyDR("HrsOnTue")))
 
-                        chkDayWed.CheckState = CType(MyDR("wdWednesday"), System.Windows.Forms.CheckState)
-                        txtWedHrs.Text = CStr(MyDR("HrsOnWed"))
+                        chkDayWed.CheckState = CType(fp_DBValue(MyDR("wdWednesday")), System.Windows.Forms.CheckState)
+                        txtWedHrs.Text = CStr(fp_DBValue(MyDR("HrsOnWed")))
 
-                        chkDayThur.CheckState = CType(MyDR("wdThursday"), System.Windows.Forms.CheckState)
-                        txtThuHrs.Text = CStr(MyDR("HrsOnThu"))
+                        chkDayThur.CheckState = CType(fp_DBValue(MyDR("wdThursday")), System.Windows.Forms.CheckState)
+                        txtThuHrs.Text = CStr(fp_DBValue(MyDR("HrsOnThu")))
 
-                        chkDayFri.CheckState = CType(MyDR("wdFriday"), System.Windows.Forms.CheckState)
-                        txtFriHrs.Text = CStr(MyDR("HrsOnFri"))
+                        chkDayFri.CheckState = CType(fp_DBValue(MyDR("wdFriday")), System.Windows.Forms.CheckState)
+                        txtFriHrs.Text = CStr(fp_DBValue(MyDR("HrsOnFri")))
 
-                        chkDaySat.CheckState = CType(MyDR("wdSaturday"), System.Windows.Forms.CheckState)
-                        txtSatHrs.Text = CStr(MyDR("HrsOnSat"))
+                        chkDaySat.CheckState = CType(fp_DBValue(MyDR("wdSaturday")), System.Windows.Forms.CheckState)
+                        txtSatHrs.Text = CStr(fp_DBValue(MyDR("HrsOnSat")))
 
                     End While
 
                 Catch ex As Exception
+                    gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
                 Finally
                     MyDR.Close()
                     MyDR = Nothing
@@ -512,5 +511,10 @@ Partial Public Class FrmStartUp
 
         Me.Cursor = Cursors.Default
     End Sub
+
+    Private Function fp_DBValue(ByVal value As Object) As Object
+        If IsDBNull(value) Then Return 0
+        Return value
+    End Function
 
 End Class
