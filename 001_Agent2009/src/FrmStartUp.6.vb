@@ -414,10 +414,13 @@ Label2:
                     If chkUseWinAuth.Checked Then
                         ls_ConnectString = "Provider=SQLOLEDB;Data Source=" & gs_ServerName & ";Initial Catalog=" & gs_InitialCatalog & ";Integrated Security = SSPI;"
                     Else
-                        ls_ConnectString = "Provider=SQLOLEDB;Data Source=" & gs_ServerName & ";Initial Catalog=" & gs_InitialCatalog & ";User ID=" & gs_DBUserid & ";Password=a"
+                        ls_ConnectString = "Provider=SQLOLEDB;Data Source=" & gs_ServerName & ";Initial Catalog=" & gs_InitialCatalog & ";User ID=" & gs_DBUserid & ";Password=" & gs_DBPassword
                     End If
-                    ' Only the first row is used. The query at ExecuteSQL runs on cnGlobal, and
-                    ' the connect string rebuilt here is left in ls_ConnectString.
+                    ' Only the first row is used. cnGlobal is reopened with the connect string
+                    ' rebuilt here before the query at ExecuteSQL runs.
+                    drStandard.Close()
+                    dbCn.Close()
+                    gp_cnGlobal(True, ls_ConnectString)
                     GoTo ExecuteSQL
 
                 Loop
@@ -530,7 +533,7 @@ ExitCheckVersion:
                 Return False
             End If
         Catch ex As Exception
-            If dbCN.State = ConnectionState.Open Then
+            If dbCN IsNot Nothing AndAlso dbCN.State = ConnectionState.Open Then
                 dbCN.Close()
                 dbCN = Nothing
             End If
