@@ -174,6 +174,7 @@ CreateFile:
         gp_NTAutoRunSQL(ADOXDatabase)
         gp_NDRelationships(ADOXDatabase)
         gp_NTAGSTableSQL(ADOXDatabase)
+        gp_CloseCatalogConnection(ADOXDatabase)
         ADOXDatabase = Nothing
 
         MessageBox.Show("New database was created successfully.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -186,6 +187,7 @@ CreateFile:
         Exit Function
 Err_gf_CreateNewFile:
         System.Windows.Forms.Cursor.Current = Cursors.Default
+        gp_CloseCatalogConnection(ADOXDatabase)
 
         ' The file already exists. Yes deletes it and retries the creation; if the file is still
         ' there, this handler runs again and asks again. No lets the user pick an existing file
@@ -254,6 +256,10 @@ Err_gf_CreateNewFileErr:
         Exit Function
 
     End Function
+    Private Sub gp_CloseCatalogConnection(ByVal Cat As ADOX.Catalog)
+        If Cat Is Nothing Then Exit Sub
+        If Cat.ActiveConnection IsNot Nothing Then Cat.ActiveConnection.Close()
+    End Sub
     ''' <summary>
     ''' Hour rules, one row per EmployeeID, which is the primary key and limited to 65 characters.
     ''' Frequency is required. Grace and per-day hours default to 0, and the wd* day flags may be
@@ -500,7 +506,7 @@ Err_gp_NDRelationships:
         cmd.let_ActiveConnection(Cat.ActiveConnection)
         Dim strSQL
         strSQL = "CREATE TABLE AGSTable ("
-        strSQL = strSQL & " ParamName VARCHAR(200) IDENTITY,"
+        strSQL = strSQL & " ParamName VARCHAR(200) NOT NULL,"
         strSQL = strSQL & " ParamValue VARCHAR(200) NULL"
         strSQL = strSQL & " );"
 
@@ -647,8 +653,8 @@ Err_gp_NDRelationships:
                 If Valfrom.ToUpper = "BILLED" Then Valfrom = "P" Else Valfrom = "N"
                 If valTo.ToUpper = "BILLED" Then valTo = "P" Else valTo = "N"
                 gf_GetReportFieldName = "{ExpenseLog.ELBilled}"
-            Case gs_ExpenseLog_CusLabels(0) & " " & gs_ExpenseLog_CusLabels(0) & " ID" : gf_GetReportFieldName = "{ExpenseLog.EmployeeID}"
-            Case gs_ExpenseLog_CusLabels(0) & " " & gs_ExpenseLog_CusLabels(0) & " ID" : gf_GetReportFieldName = "{ExpenseLog.ExpID}"
+            Case gs_ExpenseLog_CusLabels(0) & " " & gs_Employee_CusLabels(0) & " ID" : gf_GetReportFieldName = "{ExpenseLog.EmployeeID}"
+            Case gs_ExpenseLog_CusLabels(0) & " " & gs_ExpenseCode_CusLabels(0) & " ID" : gf_GetReportFieldName = "{ExpenseLog.ExpID}"
             Case gs_ExpenseLog_CusLabels(0) & " Flag 1"
                 pFieldType = "Boolean"
                 gf_GetReportFieldName = "{ExpenseLog.ELFlag1}"
@@ -656,6 +662,7 @@ Err_gp_NDRelationships:
                 pFieldType = "Boolean"
                 gf_GetReportFieldName = "{ExpenseLog.ELFlag2}"
             Case gs_ExpenseLog_CusLabels(0) & " Flag 3"
+                pFieldType = "Boolean"
                 gf_GetReportFieldName = "{ExpenseLog.ELFlag3}"
             Case gs_ExpenseLog_CusLabels(0) & " Posted"
                 pFieldType = "Boolean"
@@ -745,7 +752,7 @@ Err_gp_NDRelationships:
                 ElseIf Valfrom = "Other" Then
                     Valfrom = "5"
                 ElseIf Valfrom = "Debit" Then
-                    Valfrom = "5"
+                    Valfrom = "6"
                 ElseIf Valfrom = "Credit Card" Then
                     Valfrom = "7"
                 ElseIf Valfrom = "EFT" Then
@@ -767,7 +774,7 @@ Err_gp_NDRelationships:
                 ElseIf valTo = "Other" Then
                     valTo = "5"
                 ElseIf valTo = "Debit" Then
-                    valTo = "5"
+                    valTo = "6"
                 ElseIf valTo = "Credit Card" Then
                     valTo = "7"
                 ElseIf valTo = "EFT" Then
@@ -828,10 +835,8 @@ Err_gp_NDRelationships:
                 pFieldType = "Boolean"
             Case "Time Expense Bill Rate"
                 gf_GetReportFieldName = "{TimeExpense.TEBillRate}"
-                pFieldType = "Boolean"
             Case "Time Expense Cost Rate"
                 gf_GetReportFieldName = "{TimeExpense.TECostRate}"
-                pFieldType = "Boolean"
             Case "Time Expense Reimbursable"
                 If Valfrom.ToUpper = "YES" Then Valfrom = "-1" Else Valfrom = "0"
                 If valTo.ToUpper = "NO" Then valTo = "0" Else valTo = "-1"
@@ -853,8 +858,8 @@ Err_gp_NDRelationships:
                 gf_GetReportFieldName = "{Activity.IsInActive}"
                 pFieldType = "Boolean"
             Case gs_ActivityCode_CusLabels(0) & " Active"
-                If Valfrom.ToUpper = "YES" Then Valfrom = "-1" Else Valfrom = "0"
-                If valTo.ToUpper = "NO" Then valTo = "0" Else valTo = "-1"
+                If Valfrom.ToUpper = "YES" Then Valfrom = "0" Else Valfrom = "-1"
+                If valTo.ToUpper = "NO" Then valTo = "-1" Else valTo = "0"
                 gf_GetReportFieldName = "{Activity.IsInActive}"
                 pFieldType = "Boolean"
             Case gs_ExpenseCode_CusLabels(0) & " Billable"
@@ -939,7 +944,7 @@ Err_gp_NDRelationships:
                 .Item("Use Encryption for Data") = "0"
             End With
 
-            With crReportConnectionInfos.Item(0).Attributes 'report being passed(0 - only one report will be opened at a time)
+            With crReportConnectionInfos.Item(iTable).Attributes 'connection being updated in this pass
                 If fs_ArchiveConnectString = "" Then
                     .Item("QE_DatabaseName") = dbName
                 Else

@@ -33,6 +33,15 @@ Public Class ReportTests
         ProgramRun.Run(f, "frmReports_Activated", f, EventArgs.Empty)
     End Sub
 
+    ' A payment-method filter selects the code the filter list gives each method: Debit is 6, not
+    ' Other's 5.
+    <Fact>
+    Public Sub PaymentMethodFilterMapsDebitToItsOwnCode()
+        Dim fieldType As String = "", fromValue As String = "Other", toValue As String = "Debit"
+        Assert.Equal("{Payment.PayMethod}", gf_GetReportFieldName("Payment Method", fieldType, fromValue, toValue))
+        Assert.Equal("5|6", fromValue & "|" & toValue)
+    End Sub
+
     <Fact>
     Public Sub NewGroupKeepsTheReportAndItsAutoRunSettings()
         Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
