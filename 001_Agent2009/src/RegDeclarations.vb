@@ -135,9 +135,9 @@ Module regDeclarations
             If oEx.Message.IndexOf("initialized") = -1 Then
                 gp_ExceptionHandler(oEx, False, "BillQuick Agent 2009", True)
             End If
-            ' Whatever sParamName is, the fallback stores the value under GENERAL as PWD in the
+            ' The fallback stores the value under GENERAL with sParamName as the value name in the
             ' current user's hive.
-            gf_SaveRegSetting(AppName:="AG100", SectionName:="GENERAL", KeyName:="PWD", KeyValue:=sParamValue)
+            gf_SaveRegSetting(AppName:="AG100", SectionName:="GENERAL", KeyName:=sParamName, KeyValue:=sParamValue)
         End Try
     End Sub
 
