@@ -61,7 +61,7 @@ Module Repdeclarations
             ls_ReportFile = "\" & ls_ReportFile
         End If
         Dim rptFile As IO.FileInfo = New IO.FileInfo(ls_ReportFile)
-        If Not rptFile.Exists Then
+        If Not rptFile.Exists AndAlso GenDeclerations.gf_GetCorrectPath(gs_ReportDir, ls_ReportFile.Substring(ls_ReportFile.LastIndexOf("\"))) = "" Then
             MsgBox("The report file or path is not correct.", MsgBoxStyle.Critical, "Message")
             Exit Sub
         End If
@@ -109,6 +109,7 @@ Module Repdeclarations
                     GoTo OK
                 Else
                     MsgBox("You do not have permission to run this report.", MsgBoxStyle.Information, "Security Message")
+                    ador.Close()
                     Exit Sub
                 End If
             End If
@@ -144,6 +145,7 @@ OK:
                 strConnectionError = strConnectionError & " Please make sure the Project or Global settings are pointing" & vbLf
                 strConnectionError = strConnectionError & " to the correct file." & vbLf & vbLf
                 MsgBox(strConnectionError, MsgBoxStyle.Information, "File not found")
+                ador.Close()
                 Exit Sub
             End If
         End If
@@ -155,6 +157,7 @@ OK:
             dt = cnGlobal.GetSchema("Tables")
 
             For j11 = 0 To ReportDoc.Database.Tables.Count - 1
+                li_TableFound = 0
                 For k11 = 0 To dt.Rows.Count - 1
                     If ReportDoc.Database.Tables(j11).Name = dt.Rows(k11).Item(2) Then
                         li_TableFound = 99
@@ -165,6 +168,7 @@ OK:
                     strConnectionError = "Not a BillQuick compatible Report file"
                     strConnectionError = strConnectionError & ".Please ask your system administrator to contact technical support immediately."
                     MessageBox.Show(strConnectionError, "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    ador.Close()
                     Exit Sub
                 End If
             Next j11
@@ -369,6 +373,7 @@ OK:
 
                 If li_NumOfCopies = 0 Then li_NumOfCopies = 1
 
+                On Error GoTo PrintReportError
                 ReportDoc.PrintToPrinter(li_NumOfCopies, lb_Collate, li_fromField, li_ToField)
 
             Case "PV"
@@ -425,7 +430,7 @@ OK:
                     Dim DiskSettings As DiskFileDestinationOptions
 
                     AttachFile = ls_ReportFile
-                    AttachFile = AttachFile.Replace(".rpt", ".pdf")
+                    AttachFile = IO.Path.ChangeExtension(AttachFile, ".pdf")
                     DiskSettings = New DiskFileDestinationOptions
                     DiskSettings.DiskFileName = AttachFile
                     ReportDoc.ExportOptions.DestinationOptions = DiskSettings
@@ -455,6 +460,8 @@ OK:
         s = s.Replace(".rpc", "")
         s = s.Replace(".rpl", "")
         s = s.Replace("(SQL)", "")
+        ador.Close()
+        If UCase(Trim(PRorPV)) <> "PV" Then ReportDoc.Close()
 
         Exit Sub
 PrintReportError:
@@ -464,6 +471,7 @@ PrintReportError:
             MessageBox.Show(strConnectionError, "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
         On Error Resume Next
+        ador.Close()
         ReportDoc.Close()
         ReportDoc = Nothing
     End Sub
@@ -573,7 +581,7 @@ PrintReportError:
                                 If Pass <> "" Then
                                     MyCredential.Password = DoDecrypt(Pass)
                                 End If
-                                sd.Credentials.GetCredential(server, port, "NTLM")
+                                If MyCredential.UserName <> "" Then sd.Credentials = MyCredential
                         End Select
                     End If
                 End If
@@ -581,7 +589,7 @@ PrintReportError:
 
             'Get usessl
             Dim UseSSL As String = regDeclarations.gf_GetRegSetting("UseSSL", "")
-            sd.EnableSsl = CBool(UseSSL)
+            sd.EnableSsl = (UseSSL <> "" AndAlso CBool(UseSSL))
             Try
                 sd.Send(Msession)
             Catch ex As Exception
@@ -842,6 +850,7 @@ PrintReportError:
         Dim mrsts1 As CrystalDecisions.ReportAppServer.DataDefModel.Tables
         Dim Mrst3 As CrystalDecisions.ReportAppServer.DataDefModel.Table
         Report.Load(ReportFile)
+        Try
         rcd1 = Report.ReportClientDocument
         FieldName = FieldName.Substring(1, FieldName.Length - 2)
         pos1 = FieldName.IndexOf(".")
@@ -859,8 +868,9 @@ PrintReportError:
         Else
             lb_FilterCrystalTemp = True
         End If
-
-        Report.Close()
+        Finally
+            Report.Close()
+        End Try
         Report = Nothing
 
         ff_CheckFilterCrystalNET = lb_FilterCrystalTemp
