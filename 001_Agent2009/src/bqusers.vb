@@ -79,10 +79,12 @@ Public Class bqusers
     ''' </summary>
     Private Sub bqusers_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
 
-        gf_SaveRegSetting("AG100", Name, "Top", Top)
-        gf_SaveRegSetting("AG100", Name, "Height", Height)
-        gf_SaveRegSetting("AG100", Name, "Width", Width)
-        gf_SaveRegSetting("AG100", Name, "Left", Left)
+        Dim l_Bounds As System.Drawing.Rectangle = Bounds
+        If WindowState = System.Windows.Forms.FormWindowState.Minimized Then l_Bounds = RestoreBounds
+        gf_SaveRegSetting("AG100", Name, "Top", l_Bounds.Top)
+        gf_SaveRegSetting("AG100", Name, "Height", l_Bounds.Height)
+        gf_SaveRegSetting("AG100", Name, "Width", l_Bounds.Width)
+        gf_SaveRegSetting("AG100", Name, "Left", l_Bounds.Left)
         gf_SaveRegSetting("AG100", Name, "State", "0")
 
         gf_SaveRegSetting("AG100", Name, "AFC", chkAutoFitColumnsBQU.CheckState)
