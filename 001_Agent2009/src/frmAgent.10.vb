@@ -86,10 +86,10 @@ Partial Public Class frmAgent
                         If Not IsDBNull(.Rows(li_ScheduledReportId).Item("EndDate")) Then
                             lf_LastExecDate = .Rows(li_ScheduledReportId).Item("EndDate")
                         Else
-                            lf_LastExecDate = DateValue("1/1/2020")
+                            lf_LastExecDate = Now.Date
                         End If
                         ' Only rows whose end date is today or later are processed. A null end
-                        ' date falls back to a fixed date.
+                        ' date counts as today, so an open-ended row is always processed.
                         If DateDiff(DateInterval.Day, DateValue(CStr(Now)), lf_LastExecDate) >= 0 Then
                             If Not IsDBNull(.Rows(li_ScheduledReportId).Item("ProcessOn")) Then
                                 lf_LastExecDate = .Rows(li_ScheduledReportId).Item("ProcessOn")
@@ -180,19 +180,19 @@ Partial Public Class frmAgent
                                 ' This is reset so that the next row starts with no action codes.
                                 ls_var = ""
                             End If
-                            ' When the report error flag is set, it is cleared and control jumps
-                            ' to NextInv. ProcessOn is not updated for this row, and the remaining
-                            ' rows are not visited in this pass.
+                            ' When the report error flag is set, it is cleared and control moves
+                            ' to the next row. ProcessOn is not updated for this row, and the
+                            ' remaining rows are still visited in this pass.
                             If lb_RptErr Then
                                 lb_RptErr = False
-                                GoTo NextInv
+                                Continue For
                             End If
 
                             ' Recipients are built into one comma-separated list. Each group
                             ' source is appended with a comma only when the list already holds
                             ' something. For example, "A" plus a group result "B,C" gives "A,B,C".
                             If .Rows(li_ScheduledReportId).Item("ActionEmail") = -1 _
-                                    And .Rows(li_ScheduledReportId).Item("Emailto") <> "" Then
+                                    AndAlso .Rows(li_ScheduledReportId).Item("Emailto") & "" <> "" Then
                                 ls_Email = Trim(.Rows(li_ScheduledReportId).Item("Emailto"))
                                 li_QueryID = .Rows(li_ScheduledReportId).Item("QueryID")
                             End If

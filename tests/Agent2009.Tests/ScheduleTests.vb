@@ -64,6 +64,18 @@ Public Class ScheduleTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GroupWithNoEndDateRuns()
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            run.SignedIn()
+            run.AddReportFile("Hours.rpt")
+            run.AddSchedule("Hours.rpt", 1, Now.Date.AddDays(-5), Now.Date, print:=-1)
+            ProgramRun.Exec(gs_ConnectAgent, "UPDATE AutoRunSettings SET EndDate = NULL")
+            ProgramRun.Run(main, "fp_AutoReport")
+            Assert.Contains("Report: Hours.rpt", run.Printed())
+        End Using
+    End Sub
+
     ' Recipients by employee group, client group and employee title come from the main database.
     <Theory>
     <InlineData("emp")>
