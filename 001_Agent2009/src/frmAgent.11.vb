@@ -148,7 +148,7 @@ Partial Public Class frmAgent
                     ' The file check applies only to the Jet codes 0 and 1. Server databases are
                     ' not checked here. Exit Sub skips printing, but the Finally block still
                     ' restores the cursor.
-                    If (File.Exists(.Rows(l_iTemp).Item("DBName")) = False And (l_dtSet_Report.Tables("Tab_Report").Rows(l_iTemp).Item("IsBQDB") = 0 Or l_dtSet_Report.Tables("Tab_Report").Rows(l_iTemp).Item("IsBQDB") = 1)) Then
+                    If (l_sDBName_Rep <> "" AndAlso (File.Exists(l_sDBName_Rep) = False And (l_dtSet_Report.Tables("Tab_Report").Rows(l_iTemp).Item("IsBQDB") = 0 Or l_dtSet_Report.Tables("Tab_Report").Rows(l_iTemp).Item("IsBQDB") = 1))) Then
                         MessageBox.Show("Agent can not find the database: (" & l_dtSet_Report.Tables("Tab_Report").Rows(l_iTemp).Item("DBName") & ")" & vbCrLf & " selected for the report: (" & _
                                l_sFileString & ")" & vbCrLf & _
                                "Please make sure database selected in ""Reports Scheduler-> Database Options Section"" for this report is still valid.", "BillQuick Agent 2009", _
@@ -177,29 +177,31 @@ Partial Public Class frmAgent
 
                                 con3.ConnectionString = ls_ConnectStringForReports
 
-                                ' The cached string is set before Open. If the open fails, the
-                                ' next run with the same settings will not try to reconnect here.
-                                lsTempConnectionString = ls_ConnectStringForReports
-
+                                ' The cached string is set only after the data loads. If the open
+                                ' fails, the next run with the same settings tries again here.
                                 If con3.State <> ConnectionState.Open Then con3.Open()
                                 gp_GetCompanyInfo(con3)
                                 gp_GetActivityDefaults(con3)
 
+                                lsTempConnectionString = ls_ConnectStringForReports
+
 
                             Catch ex As Exception
 
-                                ' Only a "Server does not exist" failure shows a message. Any
-                                ' other failure is swallowed, and the report still goes on to
-                                ' print.
+                                ' A "Server does not exist" failure shows a message. Any other
+                                ' failure goes to the outer handler. The report is not printed.
                                 If (ex.Message).Contains("Server does not exist") Then
 
                                     MessageBox.Show("The scheduled report [" & l_sFileString & "] is not able to connect to the [ " & l_dtSet_Report.Tables("Tab_Report").Rows(l_iTemp).Item("DBName") & " ] database." & vbCrLf & _
                                         "Please make sure settings for this report are correct. You can check them by going to ""Reports Scheduler-> Database Options Section"". ", "BillQuick Agent 2009", _
                                         MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Exit Sub
 
                                 End If
+                                Throw
 
                             Finally
+                                con3.Dispose()
                                 con3 = Nothing
 
                             End Try
