@@ -359,9 +359,12 @@ Partial Public Class frmAgent
             l_TxtTmp.Text = 0
         End If
         Try
-            ' Double.Parse uses the current culture, in step with the separator allowed in
-            ' KeyPress. For example, "25.5" is clamped to 24 after a warning.
-            If Double.Parse(l_TxtTmp.Text) > 24 Then
+            ' Double.Parse uses a culture in step with the separator allowed in KeyPress:
+            ' the current culture under fi-FI, otherwise the invariant culture. For example,
+            ' "25.5" is clamped to 24 after a warning.
+            Dim l_Culture As CultureInfo = CultureInfo.InvariantCulture
+            If CultureInfo.CurrentCulture.Name = "fi-FI" Then l_Culture = CultureInfo.CurrentCulture
+            If Double.Parse(l_TxtTmp.Text, l_Culture) > 24 Then
                 MessageBox.Show("Daily Hours cannot exceed 24!", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 l_TxtTmp.Text = 24
             End If
@@ -371,7 +374,7 @@ Partial Public Class frmAgent
         End Try
     End Sub
 
-    Private Sub txtSunHrs_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSatHrs.Enter, txtFriHrs.Enter, txtThuHrs.Enter, txtWedHrs.Enter, txtTueHrs.Enter, txtMonHrs.Enter
+    Private Sub txtSunHrs_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSunHrs.Enter, txtSatHrs.Enter, txtFriHrs.Enter, txtThuHrs.Enter, txtWedHrs.Enter, txtTueHrs.Enter, txtMonHrs.Enter
         Dim l_TxtTmp As TextBox
 
         l_TxtTmp = CType(sender, TextBox)
@@ -381,11 +384,12 @@ Partial Public Class frmAgent
         Dim l_FolderDialog1 As FolderBrowserDialog
         Try
             l_FolderDialog1 = New FolderBrowserDialog
-            ' SelectedPath is saved whichever way the dialog closes. Errors here are ignored
+            ' SelectedPath is saved only when the dialog closes with OK. Errors here are ignored
             ' without a message.
-            l_FolderDialog1.ShowDialog()
-            txtAutoUpdatefolder.Text = l_FolderDialog1.SelectedPath
-            gf_SaveRegSetting("AG100", "GENERAL", "UPDATE_FOLDER", txtAutoUpdatefolder.Text.Trim)
+            If l_FolderDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                txtAutoUpdatefolder.Text = l_FolderDialog1.SelectedPath
+                gf_SaveRegSetting("AG100", "GENERAL", "UPDATE_FOLDER", txtAutoUpdatefolder.Text.Trim)
+            End If
         Catch ex As System.Exception
         End Try
 
@@ -446,6 +450,7 @@ Partial Public Class frmAgent
 
         Finally
             l_frmEmailSettings.Close()
+            l_frmEmailSettings.Dispose()
         End Try
     End Sub
     ''' <summary>
