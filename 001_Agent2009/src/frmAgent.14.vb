@@ -297,11 +297,11 @@ Partial Public Class frmAgent
                 End If
             End If
         Catch ex As Exception
-            End
+            gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
         End Try
 
-        ' Reached only when the save block finished without error, because the End in the Catch
-        ' stops the process at once.
+        ' Reached whether or not the save block finished without error; errors are reported in
+        ' the Catch.
         If Not objBQInstrumentGlobal Is Nothing Then
             objBQInstrumentGlobal.EndUsageTrack(Me.Name)
         End If
