@@ -49,7 +49,7 @@ Partial Public Class frmAgent
 
                         ' Frequency codes are 1 for daily only, 2 for weekly only and 3 for both;
                         ' any other value leaves both check boxes as they were.
-                        Select Case UCase(dbReaderAP("Frequency"))
+                        Select Case UCase(dbReaderAP("Frequency") & "")
                             Case "1"
                                 chkDaily.Checked = True
                                 chkWeekly.Checked = False
@@ -105,8 +105,9 @@ Partial Public Class frmAgent
                     End While
 
                 Catch ex As Exception
+                    gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
                 Finally
-                    ' A read error is dropped by the empty Catch above, so controls set before the
+                    ' A read error is reported by the Catch above, but controls set before the
                     ' error keep their new values and the rest keep their old ones.
                     dbReaderAP.Close()
                     dbReaderAP = Nothing
@@ -239,11 +240,18 @@ Partial Public Class frmAgent
                 dbFilteredRows(0) = Nothing
             Else
                 dbNewRow = dbDADS.Tables("Agent").NewRow
-                dbNewRow("EmployeeID") = cmbEmp.Text
-                ' Here the grace boxes have no blank-to-0 fallback, so an empty box throws
-                ' FormatException and the new row is never added.
-                dbNewRow("DailyGrace") = Double.Parse(txtDailyGrace.Text)
-                dbNewRow("WeeklyGrace") = Double.Parse(txtWeeklyGrace.Text)
+                dbNewRow("EmployeeID") = ls_EmployeeID
+                ' A blank grace box saves 0, as in the edit path above.
+                If txtDailyGrace.Text.Trim <> "" Then
+                    dbNewRow("DailyGrace") = Double.Parse(txtDailyGrace.Text)
+                Else
+                    dbNewRow("DailyGrace") = 0
+                End If
+                If txtWeeklyGrace.Text.Trim <> "" Then
+                    dbNewRow("WeeklyGrace") = Double.Parse(txtWeeklyGrace.Text)
+                Else
+                    dbNewRow("WeeklyGrace") = 0
+                End If
 
                 ' With neither box checked, the new row's frequency is left unassigned.
                 If chkDaily.Checked = True And chkWeekly.Checked = True Then
