@@ -11,15 +11,14 @@ Partial Public Class frmAgent
     '----------------------------------------
 
     Private Sub tmrTC_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmrTC.Tick
+        ' Guards against re-entry while a check is running; the Finally block calls DoEvents,
+        ' which can let another tick arrive.
+        If gi_TimerinProgress Then Exit Sub
         Try
             Dim lv_DiffMinutes As Object
             Dim lv_TrimedvalueFromText As Object
             Dim lv_PassedMinutes As Object
             Dim lv_DiffSeconds As Object
-
-            ' Guards against re-entry while a check is running; the Finally block calls DoEvents,
-            ' which can let another tick arrive.
-            If gi_TimerinProgress Then Exit Sub
 
             If Not IsNumeric(txtNotifyMinutes.Text) Then
                 Exit Sub
@@ -42,7 +41,7 @@ Partial Public Class frmAgent
             Else
                 '--timer update
                 gb_AfterLoad = True
-                Lblmonitor.Text = (lv_PassedMinutes \ 60) & ":" & (lv_PassedMinutes Mod 60)
+                Lblmonitor.Text = (lv_PassedMinutes \ 60) & ":" & Format(lv_PassedMinutes Mod 60, "00")
             End If
 
             If lv_DiffMinutes >= CInt(lv_TrimedvalueFromText) Then
@@ -197,9 +196,9 @@ Partial Public Class frmAgent
             cmd1 = Nothing
 
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
         Finally
-            lrs_NBHours.Close()
+            If lrs_NBHours IsNot Nothing Then lrs_NBHours.Close()
             lrs_NBHours = Nothing
 
         End Try
@@ -224,9 +223,9 @@ Partial Public Class frmAgent
             cmd2 = Nothing
 
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
         Finally
-            lrs_BillHours.Close()
+            If lrs_BillHours IsNot Nothing Then lrs_BillHours.Close()
             lrs_BillHours = Nothing
 
         End Try
@@ -255,14 +254,14 @@ Partial Public Class frmAgent
             cmd3 = Nothing
 
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
         Finally
-            lrs_UBHours.Close()
+            If lrs_UBHours IsNot Nothing Then lrs_UBHours.Close()
             lrs_UBHours = Nothing
         End Try
 
         ' When both totals are zero, this avoids dividing by a zero total.
-        If txtBillHrs.Text = "0" And txtNBTime.Text = "0" Then
+        If CDbl(txtBillHrs.Text) = 0 And CDbl(txtNBTime.Text) = 0 Then
             txtpBillHrs.Text = "0"
             txtpNBTime.Text = "0"
         Else
