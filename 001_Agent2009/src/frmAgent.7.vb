@@ -135,10 +135,10 @@ Partial Public Class frmAgent
                     If IsDBNull(rs2.Item("VacTime")) = True Then
                         txtAVac.Text = txtVAC.Text
                     Else
-                        ' Val reads the label text with a period as the decimal separator.
+                        ' The label text is read back in the current culture, the same way it was written.
                         ' Example: EmpVac 80 and 24 booked hours give 56. With the filter on, only
                         ' hours inside the range are subtracted.
-                        txtAVac.Text = (Val(txtVAC.Text) - rs2.Item("VacTime")) & ""
+                        txtAVac.Text = (If(IsNumeric(txtVAC.Text), CDbl(txtVAC.Text), Val(txtVAC.Text)) - rs2.Item("VacTime")) & ""
                     End If
 
                 Loop
