@@ -367,8 +367,11 @@ Partial Public Class frmAgent
         End If
         ' CShort limits the value to 32767 and drops leading zeros, so "007" is saved to the
         ' registry as "7".
+        Err.Clear()
         txtNotifyMinutes.Text = CShort(txtNotifyMinutes.Text)
-        gp_WritetoReg("NotifyMinutes", txtNotifyMinutes.Text)
+        If Err.Number = 0 Then
+            gp_WritetoReg("NotifyMinutes", txtNotifyMinutes.Text)
+        End If
     End Sub
 
 
@@ -466,7 +469,7 @@ Partial Public Class frmAgent
     ''' <summary>
     ''' Returns 0 on success and 1 on failure; on failure strErrMsg is filled and strResult is
     ''' emptied. moduleID is a number and goes straight into the SQL, while EmpID goes through a
-    ''' parameter. The connection is opened per call and closed only on the success path.
+    ''' parameter. The connection is opened per call and closed before the function returns.
     ''' </summary>
     Private Function ff_getSecuritySettings(ByVal moduleID As Short, ByVal EmpID As String, ByRef strResult As String, ByRef strErrMsg As String, Optional ByRef GetUpassword As Boolean = False) As Short
         'Note moduleID 0 is always for Employee_Setup
@@ -543,6 +546,9 @@ Partial Public Class frmAgent
         Finally
             If Not cmd Is Nothing Then
                 cmd = Nothing
+            End If
+            If Not cn Is Nothing Then
+                cn.Close()
             End If
         End Try
     End Function
