@@ -194,10 +194,10 @@ Partial Public Class frmAgent
             End If
 
             Try
-                ' Only the day of the month is compared, so month and year play no part. A stored
-                ' day equal to or later than today's clears the value, and it then falls back to
+                ' The full dates are compared. A stored date equal to or later than today's
+                ' clears the value, and it then falls back to
                 ' 01/01/1900 further down.
-                If DateValue(gs_LastTmrProcCall).Day >= DateValue(Now).Day Then
+                If DateValue(gs_LastTmrProcCall) >= DateValue(Now) Then
                     gs_LastTmrProcCall = ""
                 End If
             Catch ex As Exception
@@ -434,12 +434,13 @@ Partial Public Class frmAgent
                 If Not IsNothing(tmpService) Then
                     ' WaitForStatus is given no timeout, so exit blocks until the service reports
                     ' Stopped. The service is then started in place of the application. Any
-                    ' exception here is swallowed by the empty Catch.
+                    ' exception here is reported.
                     tmpService.WaitForStatus(System.ServiceProcess.ServiceControllerStatus.Stopped)
                     tmpService.Start()
                 End If
             End If
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
         End Try
     End Sub
 
