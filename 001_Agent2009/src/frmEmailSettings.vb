@@ -90,8 +90,9 @@ Public Class frmEmailSettings
 
     Private Sub cmdPickDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPickDir.Click
         Dim objfrm As New FolderBrowserDialog
-        objfrm.ShowDialog()
-        txtDirName.Text = objfrm.SelectedPath
+        If objfrm.ShowDialog() = DialogResult.OK Then
+            txtDirName.Text = objfrm.SelectedPath
+        End If
     End Sub
 
     Private Sub lblExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblExpand.Click
