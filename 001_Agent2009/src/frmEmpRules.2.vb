@@ -197,7 +197,9 @@ Partial Public Class frmEmpRules
                 Loop
             Catch ex As Exception
             Finally
-                lrsEmployee.Close()
+                If lrsEmployee IsNot Nothing Then
+                    lrsEmployee.Close()
+                End If
                 lrsEmployee = Nothing
                 lcmdCommand.Dispose()
                 lcmdCommand = Nothing
@@ -297,9 +299,11 @@ Partial Public Class frmEmpRules
                 End With
 
             Catch ex As Exception
-
+                Throw
             Finally
-                lrsEmployee.Close()
+                If lrsEmployee IsNot Nothing Then
+                    lrsEmployee.Close()
+                End If
                 lrsEmployee = Nothing
                 lcmdCommand.Dispose()
                 lcmdCommand = Nothing
@@ -375,7 +379,9 @@ Partial Public Class frmEmpRules
                 Loop
             Catch ex As Exception
             Finally
-                lrsEmpAll.Close()
+                If lrsEmpAll IsNot Nothing Then
+                    lrsEmpAll.Close()
+                End If
                 lrsEmpAll = Nothing
                 lcmdCommand2.Dispose()
                 lcmdCommand2 = Nothing
@@ -553,6 +559,7 @@ Partial Public Class frmEmpRules
                         cmdComand.Connection = ConAG
                         cmdComand.CommandText = lstrExtract
                         cmdComand.ExecuteNonQuery()
+                        cmdComand.Dispose()
                     Else
 
                         cmbAPEmp.DataSource = Nothing
@@ -593,16 +600,15 @@ Partial Public Class frmEmpRules
                 End If
                 cmdData.Fill(dsData, "EmpGrp")
 
-                cmdCommand_Grp = New OleDb.OleDbCommand("SELECT Count(*) FROM EmployeeGroupDetail", cnGlobal)
-                cmdCommand_AP.ExecuteScalar()
-                lintGroupCount = cmdCommand_AP.ExecuteScalar
-
-
                 ' A DataAdapter's Fill opens and closes a closed connection on its own, but
                 ' ExecuteReader below needs the connection already open.
                 If cnGlobal.State = ConnectionState.Closed Then
                     cnGlobal.Open()
                 End If
+
+                cmdCommand_Grp = New OleDb.OleDbCommand("SELECT Count(*) FROM EmployeeGroupDetail", cnGlobal)
+                cmdCommand_Grp.ExecuteScalar()
+                lintGroupCount = cmdCommand_Grp.ExecuteScalar
 
                 If lintGroupCount > 0 Then
 
@@ -659,6 +665,18 @@ Partial Public Class frmEmpRules
 
             If lrsData IsNot Nothing Then
                 lrsData.Close()
+            End If
+            If cmdCommand IsNot Nothing Then
+                cmdCommand.Dispose()
+            End If
+            If cmdCommand2 IsNot Nothing Then
+                cmdCommand2.Dispose()
+            End If
+            If cmdCommand_AP IsNot Nothing Then
+                cmdCommand_AP.Dispose()
+            End If
+            If cmdCommand_Grp IsNot Nothing Then
+                cmdCommand_Grp.Dispose()
             End If
             Me.BringToFront()
             System.Windows.Forms.Application.DoEvents()
