@@ -3,6 +3,8 @@ Option Explicit On
 Partial Public Class frmEmpRules
     Inherits System.Windows.Forms.Form
 
+    Private mb_AgentSaved As Boolean
+
     Private Sub frmEmpRules_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
         Try
             ' A minimized window is switched to Normal first, so it takes the Normal branch and is
@@ -293,7 +295,9 @@ Partial Public Class frmEmpRules
                     Exit Sub
                 Else
                     Call fp_UpdateAgent()
-                    MessageBox.Show("Data was saved successfully.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    If mb_AgentSaved Then
+                        MessageBox.Show("Data was saved successfully.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End If
                 End If
             ElseIf optBQGroup.Checked Then
 
@@ -349,6 +353,7 @@ Partial Public Class frmEmpRules
 
         Try
 
+            mb_AgentSaved = False
             TmpAgentSel = cmbBQEmp.Text.Trim
 
             CmdAgent.Connection = ConAG
@@ -457,6 +462,7 @@ Partial Public Class frmEmpRules
             If DsAgent.HasChanges(DataRowState.Modified) Or DsAgent.HasChanges(DataRowState.Added) Then
                 DaAgent.Update(DsAgent.Tables("Agent_Data"))
             End If
+            mb_AgentSaved = True
 
             ' Both combos are rebound to the freshly filled table so they list the row just saved.
             ' The table holds at least that row, so Rows(0) exists.
@@ -524,10 +530,12 @@ Partial Public Class frmEmpRules
             cmbAPEmp.DataSource = DsAgent.Tables("Agent_Data")
             cmbAPEmpDel.DataSource = Nothing
             cmbAPEmpDel.DataSource = DsAgent.Tables("Agent_Data")
-            cmbAPEmp.Rows(0).Selected = True
-            cmbAPEmp.Rows(0).Activated = True
-            cmbAPEmpDel.Rows(0).Selected = True
-            cmbAPEmpDel.Rows(0).Activated = True
+            If cmbAPEmpDel.Rows.Count > 0 Then
+                cmbAPEmp.Rows(0).Selected = True
+                cmbAPEmp.Rows(0).Activated = True
+                cmbAPEmpDel.Rows(0).Selected = True
+                cmbAPEmpDel.Rows(0).Activated = True
+            End If
             DaAgent.Dispose()
             DsAgent.Dispose()
 
