@@ -95,24 +95,24 @@ Partial Public Class frmEmpRules
             ' All fields are parsed here before any statement runs. Text that is not a number
             ' makes Double.Parse throw, and the outer Catch then ends the apply with nothing
             ' written.
-            strSQL = strSQL & ",DailyGrace=" & Double.Parse(txtDailyGrace.Text)
-            strSQL = strSQL & ",WeeklyGrace=" & Double.Parse(txtWeeklyGrace.Text)
+            strSQL = strSQL & ",DailyGrace=" & Double.Parse(txtDailyGrace.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            strSQL = strSQL & ",WeeklyGrace=" & Double.Parse(txtWeeklyGrace.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             ' Concatenating a CheckState writes its numeric value: 0 unchecked, 1 checked, 2
             ' indeterminate.
             strSQL = strSQL & ",wdSunday=" & chkDaySun.CheckState
-            strSQL = strSQL & ",HrsOnSun=" & Double.Parse(txtSunHrs.Text)
+            strSQL = strSQL & ",HrsOnSun=" & Double.Parse(txtSunHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             strSQL = strSQL & ",wdMonday=" & chkDayMon.CheckState
-            strSQL = strSQL & ",HrsOnMon=" & Double.Parse(txtMonHrs.Text)
+            strSQL = strSQL & ",HrsOnMon=" & Double.Parse(txtMonHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             strSQL = strSQL & ",wdTuesday=" & chkDayTue.CheckState
-            strSQL = strSQL & ",HrsOnTue=" & Double.Parse(txtTueHrs.Text)
+            strSQL = strSQL & ",HrsOnTue=" & Double.Parse(txtTueHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             strSQL = strSQL & ",wdWednesday=" & chkDayWed.CheckState
-            strSQL = strSQL & ",HrsOnWed=" & Double.Parse(txtWedHrs.Text)
+            strSQL = strSQL & ",HrsOnWed=" & Double.Parse(txtWedHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             strSQL = strSQL & ",wdThursday=" & chkDayThur.CheckState
-            strSQL = strSQL & ",HrsOnThu=" & Double.Parse(txtThuHrs.Text)
+            strSQL = strSQL & ",HrsOnThu=" & Double.Parse(txtThuHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             strSQL = strSQL & ",wdFriday=" & chkDayFri.CheckState
-            strSQL = strSQL & ",HrsOnFri=" & Double.Parse(txtFriHrs.Text)
+            strSQL = strSQL & ",HrsOnFri=" & Double.Parse(txtFriHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             strSQL = strSQL & ",wdSaturday=" & chkDaySat.CheckState
-            strSQL = strSQL & ",HrsOnSat=" & Double.Parse(txtSatHrs.Text)
+            strSQL = strSQL & ",HrsOnSat=" & Double.Parse(txtSatHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
             strSQL = strSQL & ",chkEmployee=" & chkEmployee.CheckState & ""
 
             i = 1
@@ -158,7 +158,7 @@ Partial Public Class frmEmpRules
                 Dim sEmp As String
                 sEmp = dsGeneral.Tables("EmpGrp_One").Rows(e).Item("EmployeeID")
 
-                drAgent = dsGeneral.Tables("Emp_Agent").Select("EmployeeID='" & sEmp & "'")
+                drAgent = dsGeneral.Tables("Emp_Agent").Select("EmployeeID='" & Replace(sEmp, "'", "''") & "'")
 
                 If drAgent.Length <= 0 Then
                     strSQL = "INSERT INTO Agent(DailyGrace,WeeklyGrace,Frequency,"
@@ -166,23 +166,23 @@ Partial Public Class frmEmpRules
                     strSQL = strSQL & "wdwednesday,HrsOnWed,wdthursday,HrsOnThu,wdfriday,HrsOnFri,"
                     strSQL = strSQL & "wdsaturday,HrsOnSat,EmployeeID,chkEmployee) "
                     strSQL = strSQL & "VALUES ("
-                    strSQL = strSQL & Double.Parse(txtDailyGrace.Text) & ","
-                    strSQL = strSQL & Double.Parse(txtWeeklyGrace.Text) & ","
+                    strSQL = strSQL & Double.Parse(txtDailyGrace.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+                    strSQL = strSQL & Double.Parse(txtWeeklyGrace.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                     strSQL = strSQL & Frquency & ","
                     strSQL = strSQL & chkDaySun.CheckState & ","
-                    strSQL = strSQL & Double.Parse(txtSunHrs.Text) & ","
+                    strSQL = strSQL & Double.Parse(txtSunHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                     strSQL = strSQL & chkDayMon.CheckState & ","
-                    strSQL = strSQL & Double.Parse(txtMonHrs.Text) & ","
+                    strSQL = strSQL & Double.Parse(txtMonHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                     strSQL = strSQL & chkDayTue.CheckState & ","
-                    strSQL = strSQL & Double.Parse(txtTueHrs.Text) & ","
+                    strSQL = strSQL & Double.Parse(txtTueHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                     strSQL = strSQL & chkDayWed.CheckState & ","
-                    strSQL = strSQL & Double.Parse(txtWedHrs.Text) & ","
+                    strSQL = strSQL & Double.Parse(txtWedHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                     strSQL = strSQL & chkDayThur.CheckState & ","
-                    strSQL = strSQL & Double.Parse(txtThuHrs.Text) & ","
+                    strSQL = strSQL & Double.Parse(txtThuHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                     strSQL = strSQL & chkDayFri.CheckState & ","
-                    strSQL = strSQL & Double.Parse(txtFriHrs.Text) & ","
+                    strSQL = strSQL & Double.Parse(txtFriHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                     strSQL = strSQL & chkDaySat.CheckState & ","
-                    strSQL = strSQL & Double.Parse(txtSatHrs.Text) & ",'"
+                    strSQL = strSQL & Double.Parse(txtSatHrs.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'"
                     strSQL = strSQL & Replace(sEmp, "'", "''") & "',"
                     strSQL = strSQL & chkEmployee.CheckState & ""
                     strSQL = strSQL & ");"
@@ -264,8 +264,9 @@ Partial Public Class frmEmpRules
             End If
 
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
         Finally
-            rd1.Close()
+            If Not rd1 Is Nothing Then rd1.Close()
             rd1 = Nothing
             CmdEmp.Dispose()
             CmdEmp = Nothing
@@ -320,6 +321,7 @@ SkipDeleteFromAgent:
                 cmbAPEmp.DataSource = dsGeneral.Tables("Agent")
             End If
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "BillQuick Agent 2009", True)
         Finally
             If Not rd2 Is Nothing Then rd2.Close()
             rd2 = Nothing
@@ -340,7 +342,7 @@ SkipFirstDelete:
         Dim oCmd2 As New OleDbCommand("SELECT Count(*) FROM EmployeeGroupDetail", cnGlobal)
         oCmd2.ExecuteScalar()
 
-        GrpCount = oCmd.ExecuteScalar()
+        GrpCount = oCmd2.ExecuteScalar()
         If GrpCount > 0 Then
 
             daGeneral = New OleDbDataAdapter(sSQL2, cnGlobal)
