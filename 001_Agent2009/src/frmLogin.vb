@@ -257,12 +257,14 @@ Public Class frmLogin
                     cmdok.Enabled = True
                     cmdcancel.BringToFront()
                     cmdcancel.Enabled = False
+                    fp_CheckUser = False
 
                 End If
             End If
            
         Catch excep As Exception
             gp_ExceptionHandler(excep, False, "BillQuick Agent 2009", True)
+            fp_CheckUser = False
         End Try
         Exit Function
 
@@ -273,11 +275,11 @@ Not_AuthorizedUSER:
         Dim SQL As String
         Dim CMD As OleDb.OleDbCommand
         Dim strUTemp, upwdOnly As String
+        Dim cn As New OleDb.OleDbConnection
         Try
             SQL = "SELECT Settings FROM SecurityTable WHERE ModuleID=?"
             SQL = SQL & " AND EmployeeID=?;"
 
-            Dim cn As New OleDb.OleDbConnection
             With cn
 
                 .ConnectionString = gs_ConnectString
@@ -337,6 +339,7 @@ Not_AuthorizedUSER:
             Exit Function
         Finally
             If Not CMD Is Nothing Then CMD = Nothing
+            If Not cn Is Nothing Then cn.Close()
         End Try
 
     End Function
