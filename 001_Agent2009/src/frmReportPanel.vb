@@ -385,6 +385,8 @@ Public Class frmReportPanel
                 s_SqlStatement = "SELECT * FROM [ReportGroup] ORDER  BY [GroupName];"
                 ' From here on the dataAdapter field reads ReportGroup into Qry2, so later Update
                 ' calls through it no longer target the Report table.
+                cmdBuilder.Dispose()
+                dataAdapter.Dispose()
                 dataAdapter = New OleDbDataAdapter(s_SqlStatement, ConAG)
                 cmdBuilder = New OleDbCommandBuilder(dataAdapter)
                 dataAdapter.Fill(datasource, "Qry2")
@@ -625,6 +627,8 @@ Public Class frmReportPanel
                 'Getting the ID for the new query
 
                 s_SqlStatement = "SELECT * FROM [Report] ORDER  BY [QueryName];"
+                cmdBuilder.Dispose()
+                dataAdapter.Dispose()
                 dataAdapter = New OleDbDataAdapter(s_SqlStatement, ConAG)
                 cmdBuilder = New OleDbCommandBuilder(dataAdapter)
                 dataAdapter.Fill(datasource, "Qry2")
@@ -738,6 +742,10 @@ Public Class frmReportPanel
             dataAdapter_Setting = Nothing
             cmdBuilder_Setting.Dispose()
             cmdBuilder_Setting = Nothing
+            cmdBuilder_Grp.Dispose()
+            cmdBuilder_Grp = Nothing
+            dA_Grp.Dispose()
+            dA_Grp = Nothing
 
         Catch ex As Exception
             mdlStandard.gp_ExceptionHandler(ex, False, "VelroVio Agent 2009", True)
