@@ -233,6 +233,7 @@ Partial Public Class frmReports
         Dim lDTSchma As DataTable = cnGlobal.GetSchema("Tables")
         Dim lIsTableOk As Boolean
         For lCount6 = 0 To lReport.Database.Tables.Count - 1
+            lIsTableOk = False
             For lCount7 = 0 To lDTSchma.Rows.Count - 1
                 If lReport.Database.Tables(lCount6).Name = lDTSchma.Rows(lCount7).Item(2) Then
                     lIsTableOk = True
@@ -291,6 +292,7 @@ Partial Public Class frmReports
         Exit Sub
 lErrorHandle:
         Cursor.Current = Cursors.Default
+        If Not lReport Is Nothing Then lReport.Close()
         Dim lMsgText As String
         If lCount5 = 504 Then
             lMsgText = " BillQuick Agent could not locate the following file" & ControlChars.Lf & ControlChars.Lf
