@@ -132,7 +132,7 @@ Partial Public Class frmReports
         End If
         gp_SetColorScheme(sender, True, False, True, True, 10, 0)
         fp_SetGridlayout(e)
-        Me.gridFileList.DisplayLayout.Bands(0).Columns(0).Header.Caption = "Report File Name"
+        If IsSubDir_Reports = False Then Me.gridFileList.DisplayLayout.Bands(0).Columns(0).Header.Caption = "Report File Name"
     End Sub
 
     ''' <summary>
@@ -203,7 +203,7 @@ Partial Public Class frmReports
 
     Private Sub gridFileList_AfterSortChange(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.BandEventArgs) Handles gridFileList.AfterSortChange
         ' Keeps the first row active after a sort.
-        Me.gridFileList.Rows(0).Activated = True
+        If Me.gridFileList.Rows.Count > 0 Then Me.gridFileList.Rows(0).Activated = True
     End Sub
 
     Private Sub cmbDate1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDate1.SelectedIndexChanged
@@ -303,13 +303,14 @@ Partial Public Class frmReports
             DsSqlDset.Dispose()
             SqlDadapter.Dispose()
         Catch ex As System.Exception
+            gp_ExceptionHandler(ex, False, "frmReports_fp_SelEmailGroups", False)
         Finally
         End Try
     End Sub
 
     Private Sub fp_NewClick()
         ' A report must be chosen. A row with children is a group, not a report.
-        If gridFileList.Selected.Rows.Count = 0 Or gridFileList.ActiveRow.HasChild = True Then
+        If gridFileList.Selected.Rows.Count = 0 OrElse gridFileList.ActiveRow.HasChild = True Then
             MessageBox.Show("Report name cannot be left blank." & vbNewLine & "Please select a report from the list.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Exit Sub
