@@ -360,7 +360,7 @@ Partial Public Class frmReports
             'it is a must to provide Server Name, UserID and Database Name
             'And it is also a must if UseWinAuth is not checked that user gives password at time of creating 
             'database definition
-            If txtDBSQLServerName.Text = "" Or (chkUseWinAuth.Checked = False And (txtSQLUserID.Text = "" Or cmbSQLDB.Text = "")) Then
+            If txtDBSQLServerName.Text = "" Or cmbSQLDB.Text = "" Or (chkUseWinAuth.Checked = False And txtSQLUserID.Text = "") Then
                 MessageBox.Show("One or more of the required fields are blank. Please make sure that " & vbCrLf & "you have specified the Server Name, UserID & Database Name!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
@@ -507,6 +507,7 @@ Partial Public Class frmReports
             Try
                 Dim ObjCn As New OleDbConnection(ls_ConnectStringForReports)
                 ObjCn.Open()
+                ObjCn.Dispose()
             Catch ex As OleDbException
                 MessageBox.Show(ex.Message, "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
