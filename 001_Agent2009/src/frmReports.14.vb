@@ -234,6 +234,9 @@ Partial Public Class frmReports
             Exit Sub
         End If
 
+        oSQLServer.Close()
+        oSQLServer = Nothing
+
         ' retrieve a list of the databases on the server
         Dim cnSQLDatabases As New OleDb.OleDbConnection
         On Error Resume Next
@@ -261,7 +264,7 @@ Partial Public Class frmReports
             dblname = dblname.ToUpper
             ' Names are compared uppercased; system and sample databases and names ending in ARK
             ' are left out.
-            If dblname.Substring(dblname.Length - 3) = "ARK" Or dblname = "MASTER" Or _
+            If dblname.EndsWith("ARK", StringComparison.Ordinal) Or dblname = "MASTER" Or _
             dblname = "MSDB" Or dblname = "MODEL" Or _
                 dblname = "PUBS" Or dblname = "NORTHWIND" Then
             Else
@@ -308,6 +311,10 @@ Resume1:
             End If
             If cmbQueryName.Text.Trim = "" Then
                 MessageBox.Show("Please select a group prior to adding a report.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            If gridFileList.ActiveRow Is Nothing Then
+                MessageBox.Show("Please select a report prior to adding it.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             ' Only rows that have a parent are added; top-level rows in the file grid are skipped.
