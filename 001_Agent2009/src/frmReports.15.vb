@@ -84,6 +84,7 @@ Partial Public Class frmReports
                 ' expression with quoted literals. A query is identified by its name and its
                 ' report together, so the same name under another report does not match.
                 drQ = dSet.Tables("Qry").Select("QueryName='" & ls_QryName.Replace("'", "''") & "' AND QueryReportName='" & Replace(fs_ReportWanted, "'", "''") & "'")
+                If drQ.Length = 0 Then fp_DetectChanges = True : Exit Function
                 ls_QueryID = drQ(0)("QueryID") & ""
 
                 If drQ.Length > 0 Then
@@ -249,9 +250,9 @@ Partial Public Class frmReports
                         If drQAutoRuning(0)("EmailClientGps") & "" <> Me.txtEmailClientGps.Text Then fp_DetectChanges = True : Exit Function
                         If drQAutoRuning(0)("EmailClientGps") & "" <> Me.cmbClientGps.Text Then fp_DetectChanges = True : Exit Function
 
-                        If drQAutoRuning(0)("EmailEmplTitles") <> Me.txtEmailTitles.Text Then fp_DetectChanges = True : Exit Function
+                        If drQAutoRuning(0)("EmailEmplTitles") & "" <> Me.txtEmailTitles.Text Then fp_DetectChanges = True : Exit Function
                         If drQAutoRuning(0)("EmailEmplTitles") & "" <> Me.cmbEmpTitles.Text Then fp_DetectChanges = True : Exit Function
-                        If drQAutoRuning(0)("PrinterName") <> Me.cmbPrinterName.Text Then fp_DetectChanges = True : Exit Function
+                        If drQAutoRuning(0)("PrinterName") & "" <> Me.cmbPrinterName.Text Then fp_DetectChanges = True : Exit Function
                         ' Schedule dates are compared as short-date text, so only the date part
                         ' counts and a different time of day is not a change.
                         If Me.cmbProcessOn.Value <> FormatDateTime(drQAutoRuning(0)("ProcessOn"), DateFormat.ShortDate) Then fp_DetectChanges = True : Exit Function
