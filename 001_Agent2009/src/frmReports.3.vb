@@ -398,7 +398,7 @@ Partial Public Class frmReports
             ls_WhereClause = ff_FilterStringNET(ls_ReportNameinDB)
             If chkAppend.Checked = True Then
                 bAddEmGroupFlag = True
-                sNewQueryEM = txtQuery.Text & "".Trim
+                sNewQueryEM = (txtQuery.Text & "").Trim
             End If
 
 
