@@ -280,8 +280,8 @@ gotdatatype:
                     fs_FilterCriteria1 = fs_FilterCriteria1 & "))"
                 Else
                     fs_FilterCriteria1 = "("
-                    fs_FilterCriteria1 = fs_FilterCriteria1 & fs_CriteriaFieldName & " >= '" & txtCritFromDate & "' "
-                    fs_FilterCriteria1 = fs_FilterCriteria1 & "AND " & fs_CriteriaFieldName & " <= '" & txtCritToDate & "'"
+                    fs_FilterCriteria1 = fs_FilterCriteria1 & fs_CriteriaFieldName & " >= '" & Replace(txtCritFromDate, "'", "''") & "' "
+                    fs_FilterCriteria1 = fs_FilterCriteria1 & "AND " & fs_CriteriaFieldName & " <= '" & Replace(txtCritToDate, "'", "''") & "'"
                     fs_FilterCriteria1 = fs_FilterCriteria1 & ")"
                 End If
             Else
