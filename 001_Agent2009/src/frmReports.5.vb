@@ -108,9 +108,11 @@ Partial Public Class frmReports
 
                 If ldrXQuers.Length > 0 Then
                     ' GroupID links sibling queries and their one schedule row in Autorunstng.
-                    ' With no matching query it stays Nothing, and the filters below then compare
-                    ' against ''.
+                    ' With no matching query there is no GroupID to link, so the save stops here.
                     ls_GroupID = ldrXQuers(0).Item("GroupID")
+                Else
+                    MessageBox.Show("Create a Memorised Report prior to saving the current report settings!", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
                 End If
 
                 If ldrXQuers.Length > 0 Then
