@@ -112,6 +112,7 @@ Partial Public Class frmReports
             Dim ldr_TempArr As DataRow()
             lstr_Rep = Trim(cmbQueryName.Text) & ""
             ldr_TempArr = dSet.Tables("Qry").Select("QueryName='" & Replace(lstr_Rep, "'", "''") & "' AND QueryReportName='" & Replace(CStr(lstRepName.SelectedItem), "'", "''") & "'")
+            If ldr_TempArr.Length = 0 Then Exit Sub
             lstr_ID = ldr_TempArr(0)("QueryID") & ""
             If ldr_TempArr.Length > 0 Then lstr_ID = (ldr_TempArr(0)("GroupID") & "")
 
