@@ -192,7 +192,7 @@ Partial Public Class frmReports
                         Case 2, 3
                             FrameSelectSQLDB.Enabled = True
                             FrameSelectACCDB.Enabled = False
-                            If drowTemp(0).Item("UsesWinAuth") <> "0" Then
+                            If chkUseWinAuth.CheckState = System.Windows.Forms.CheckState.Checked Then
                                 ' With Windows authentication, SSPI is used and no user ID or
                                 ' password is put in the string.
                                 ls_ConnectStringForReports = "Provider=SQLOLEDB;Data Source=" & txtDBSQLServerName.Text & ";Initial Catalog=" & cmbSQLDB.Text & ";Integrated Security = SSPI;"
@@ -218,7 +218,7 @@ Partial Public Class frmReports
                 ' the error.
                 If lb_RptErr = True Then
                     lb_RptErr = False
-                    MessageBox.Show("Agent was unable to connect to the database selected for the Report: (" & fs_ReportWanted & ")" & vbCrLf & "Please make sure all database credentials are correct in Reports Scheduler database options section for this report" _
+                    MessageBox.Show("Agent was unable to connect to the database selected for the Report: (" & drowTemp(0).Item("QueryReportName") & "" & ")" & vbCrLf & "Please make sure all database credentials are correct in Reports Scheduler database options section for this report" _
                                      , "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
