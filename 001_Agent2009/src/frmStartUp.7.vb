@@ -38,19 +38,22 @@ Partial Public Class FrmStartUp
         Dim txtBox As TextBox = CType(sender, TextBox)
 
         ' Selecting the whole text on entry lets the next keystroke replace the old value.
+        txtBox.SelectionStart = 0
         txtBox.SelectionLength = _
                                 txtBox.Text.Length
     End Sub
 
     Private Sub cmdAutoUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAutoUpdate.Click
         Try
-            With New FolderBrowserDialog
+            Using dlgFolder As New FolderBrowserDialog
+            With dlgFolder
                 If .ShowDialog() = DialogResult.OK Then
                     txtAutoUpdatefolder.Text = .SelectedPath
                     ' The folder is written to the registry only when the dialog returns OK.
                     gf_SaveRegSetting("AG100", "GENERAL", "UPDATE_FOLDER", txtAutoUpdatefolder.Text.Trim)
                 End If
             End With
+            End Using
         Catch ex As Exception
             'do nothing
         End Try
@@ -66,6 +69,7 @@ Partial Public Class FrmStartUp
         Finally
             ' Close runs in Finally, so the form is closed even if ShowDialog throws.
             frmSMTPSetting.Close()
+            frmSMTPSetting.Dispose()
         End Try
 
     End Sub
