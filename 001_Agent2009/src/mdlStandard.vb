@@ -303,11 +303,11 @@ Module mdlStandard
                     oldPwd = .TextBox1.Text.Trim
                     .Dispose()
 
-                    oldPwd = DoEncrypt((oldPwd))
-
                     If oldPwd = "" Then
                         Exit Function
                     End If
+
+                    oldPwd = DoEncrypt((oldPwd))
                 End With
 
             End If
@@ -453,7 +453,7 @@ Module mdlStandard
         ConnBounced = False
 
         If conn.State = ConnectionState.Closed Then
-            gp_cnGlobal(True, conn.ConnectionString)
+            conn.Open()
             ConnBounced = True
         End If
 
@@ -473,6 +473,8 @@ Module mdlStandard
         strSettings = cmdSettings.ExecuteScalar & ""
 
         cmdSettings.Dispose()
+
+        If ConnBounced Then conn.Close()
 
         Return strSettings.Trim
 
@@ -847,6 +849,9 @@ Err_Resume:
             If (cmdTmp IsNot Nothing) Then
                 cmdTmp = Nothing
             End If
+            If (conTmp IsNot Nothing) Then
+                conTmp.Close()
+            End If
 
         End Try
 
@@ -1109,12 +1114,10 @@ Err_Resume:
             Dim readerUser, readerUserCount As System.Data.OleDb.OleDbDataReader
             Dim intCount As Integer
 
+            gp_cnGlobal(True, cnGlobal.ConnectionString)
+
             If Trim(EmpID) = "" Then
                 Return 0
-            End If
-
-            If cnGlobal.State = ConnectionState.Closed Then
-                cnGlobal.Open()
             End If
 
             Select Case fAction.ToUpper
@@ -1441,7 +1444,7 @@ Err_Resume:
 
             Finally
 
-                logFile.Close()
+                If logFile IsNot Nothing Then logFile.Close()
 
             End Try
 
@@ -1750,7 +1753,7 @@ Err_Check:
 
                 pwdFile = DoEncrypt((pwd))
 
-                If pwdFile = "" Then
+                If pwd = "" Then
                     CheckPassword = Nothing
                     Exit Function
                 End If
