@@ -125,6 +125,9 @@ Public Class clsBQAlert
             ' The business-data connection is opened only when the alert list came back.
             If Not (dtCurrentAlerts Is Nothing) Then
                 gp_cnGlobal(True)
+            Else
+                gp_cnAGGlobal(False)
+                Exit Sub
             End If
 
             ' Each leave code comes from the ACTIVITY settings. With no setting, the GEN:
@@ -162,9 +165,9 @@ Public Class clsBQAlert
                 sCompFieldType = dtCurrentAlerts.Rows(i).Item("CompFieldType") & ""
                 sCompValue = dtCurrentAlerts.Rows(i).Item("CompValue") & ""
                 ' Decimal commas are turned into points so that fp_SQLNumber can parse them under
-                ' the invariant culture; "12,5" becomes "12.5". This runs before the type is
-                ' checked, so text and date values lose their commas too.
-                sCompValue = sCompValue.Replace(",", ".")
+                ' the invariant culture; "12,5" becomes "12.5". Text and date values keep their
+                ' commas.
+                If sCompFieldType <> "S" AndAlso sCompFieldType <> "D" Then sCompValue = sCompValue.Replace(",", ".")
                 sCompFieldOperator = dtCurrentAlerts.Rows(i).Item("CompFieldOperator") & ""
                 sAlertName = dtCurrentAlerts.Rows(i).Item("AlertName") & ""
                 sAlertID = dtCurrentAlerts.Rows(i).Item("AlertDetailsID") & ""
@@ -293,12 +296,12 @@ Public Class clsBQAlert
                 'date diff syntax is totally different and anything returned in the date functions need to be cast to date
                 If gs_DataProvider.ToUpper = "SQL" Then
                     sVBFormula = sVBFormula.Replace("DATEDIFF('d'", "DATEDIFF(day")
-                    sVBFormula = sVBFormula.Replace("Now()", "GetDate()")
                     sVBFormula = sVBFormula.Replace("Date()", "CAST(FLOOR(CAST(GetDate() AS float)) AS datetime)")
-                    ' Order matters here. Now() becomes GetDate() first, and the Date()
-                    ' replacement then also matches inside that GetDate(), which leaves
-                    ' "GetCAST(FLOOR(...". This line removes the stray "Get". As a result, Now()
-                    ' in a stored formula ends up as today's date at midnight, the same as Date().
+                    sVBFormula = sVBFormula.Replace("Now()", "GetDate()")
+                    ' Order matters here. Date() is replaced before Now(), so the GetDate() made
+                    ' from Now() keeps its time part. A GetDate() already in the stored formula is
+                    ' still matched by the Date() replacement, which leaves "GetCAST(FLOOR(...".
+                    ' This line removes the stray "Get".
                     sVBFormula = sVBFormula.Replace("GetCAST", "CAST")
 
                     'Leave Vacation
@@ -432,6 +435,8 @@ Public Class clsBQAlert
             ' database.
             strErrorMessage &= vbCrLf & "The SQL String used for this action query is " & vbCrLf & vbCrLf & sVBFormula
             MessageBox.Show(strErrorMessage, "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            gp_cnGlobal(False)
+            gp_cnAGGlobal(False)
 
 
         End Try
@@ -657,7 +662,7 @@ Public Class clsBQAlert
                                     Else
                                         cmd.Password = DoDecrypt(ServerName)
                                     End If
-                                    mailClient.Credentials.GetCredential(Host, CInt(ServerPort), "NTLM")
+                                    If cmd.UserName <> "" Then mailClient.Credentials = cmd
                             End Select
                         End If
                     End If
@@ -667,7 +672,7 @@ Public Class clsBQAlert
 
                 'SMTP is tighter in terms of email addresses being resolved
                 'so we need to handle the exception here
-                mailClient.EnableSsl = CBool(ServerName)
+                mailClient.EnableSsl = (ServerName <> "" AndAlso CBool(ServerName))
                 mailClient.Send(msg)
 
             ElseIf pUseForEmail = "MAPI" Then
@@ -687,6 +692,8 @@ Public Class clsBQAlert
                 ' loop runs while a comma remains.
                 strAddress = ToAddress & ","
                 While strAddress.Contains(",")
+                    Dim sRecipient As String = strAddress.Split(","c)(0)
+                    strAddress = strAddress.Substring(sRecipient.Length + 1)
 
                     ' There is one sign-on, message and sign-off per recipient. An error for one
                     ' recipient is swallowed and the loop moves on to the rest.
@@ -697,8 +704,7 @@ Public Class clsBQAlert
                         mapMessages.Compose()
                         mapMessages.MsgSubject = Subject
                         mapMessages.MsgNoteText = Body
-                        mapMessages.RecipAddress = strAddress.Split(","c)(0)
-                        strAddress = strAddress.Replace(strAddress.Split(","c)(0) & ",", "")
+                        mapMessages.RecipAddress = sRecipient
                         mapMessages.ResolveName()
                         mapMessages.AddressResolveUI = False
 

@@ -187,13 +187,11 @@ Public Class clsBQAlert
 
                 If gs_DataProvider.ToUpper() = "SQL" Then
                     lsReq_WH = lsReq_WH.Replace("DATEDIFF('d'", "DATEDIFF(day")
-                    ' Now() becomes GetDate() here, and the next step also matches the "Date()"
-                    ' inside that GetDate(), giving "GetCAST(FLOOR(CAST(GetDate() AS float)) AS
-                    ' datetime)". The GetCAST step then strips the "Get" prefix. Keep these three
-                    ' steps in this order. The net result is that Now() in a formula becomes
-                    ' today's date at midnight, the same as Date().
-                    lsReq_WH = lsReq_WH.Replace("Now()", "GetDate()")
+                    ' Date() is replaced before Now(), so the GetDate() made from Now() keeps its
+                    ' time part. A GetDate() already in the formula is still matched by the Date()
+                    ' step, giving "GetCAST(...)"; the GetCAST step strips the "Get" prefix.
                     lsReq_WH = lsReq_WH.Replace("Date()", "CAST(FLOOR(CAST(GetDate() AS float)) AS datetime)")
+                    lsReq_WH = lsReq_WH.Replace("Now()", "GetDate()")
                     lsReq_WH = lsReq_WH.Replace("GetCAST", "CAST")
 
                     If liAlertID_Child = "6" Then
