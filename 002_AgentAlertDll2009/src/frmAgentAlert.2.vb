@@ -273,7 +273,7 @@ Partial Public Class frmAgentAlert
             sSql = "SELECT DISTINCT (Employee.EmployeeID) as ID, Employee.EmpFName as First_Name, EmpLName as Last_Name" & _
             " FROM Employee INNER JOIN Project ON Employee.EmployeeID = Project.EmployeeID WHERE Employee.Status='Active';"
         Else
-            sSql = "SELECT DISTINCT (Employee.EmpManager) as ID, Employee.EmpFName as First_Name, Employee.EmpLName as Last_Name" & _
+            sSql = "SELECT DISTINCT (Employee.EmpManager) as ID, Employee1.EmpFName as First_Name, Employee1.EmpLName as Last_Name" & _
             " FROM Employee INNER JOIN Employee As Employee1 ON Employee.EmpManager = Employee1.EmployeeID WHERE Employee.Status='Active';"
         End If
 
@@ -373,7 +373,7 @@ Partial Public Class frmAgentAlert
             ' The row being saved matches its own name once, so only more than one match counts as
             ' a duplicate. Quotes are doubled so a name with an apostrophe still forms a valid
             ' filter.
-            Row = dsAlertDetail.Tables("AlertDetails").Select("AlertName ='" & txtAlertName.Text.Trim.Replace("'", "''") & "'")
+            Row = dsAlertDetail.Tables("AlertDetails").Select("TRIM(AlertName) ='" & txtAlertName.Text.Trim.Replace("'", "''") & "'")
             If Row.Length > 1 Then
                 bInError = True
                 MessageBox.Show("The Alert Name you entered already exists, Please enter a different and unique Alert Name.", "VelroVio Agent 2009", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -421,9 +421,10 @@ Partial Public Class frmAgentAlert
             Beep()
 
         Catch excep As Exception
-            ' On any error all unsaved changes in the table are discarded. bInError is False here,
-            ' so Finally returns the screen to list mode.
-            dsAlertDetail.Tables("AlertDetails").RejectChanges()
+            ' On any error the message is shown and the unsaved changes are kept. bInError is set
+            ' here, so Finally leaves the screen in edit mode, where Cancel discards the changes.
+            bInError = True
+            MessageBox.Show("An Error Occurred in  cmdSave_Click  : " & excep.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             If bInError = False Then
                 bInError = False
@@ -537,6 +538,8 @@ Partial Public Class frmAgentAlert
             End If
 
         Catch excep As Exception
+            dsAlertDetail.Tables("AlertDetails").RejectChanges()
+            MessageBox.Show("An Error Occurred in  cmdDelete_Click  : " & excep.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             gdViewAlerts.EndUpdate()
         End Try
