@@ -83,14 +83,12 @@ Partial Public Class frmAgentAlert
 
         If chkFilter3.CheckState = CheckState.Checked And (cmbFilterFrom3.Text = "" Or cmbFilterTo3.Text = "") Then
             MessageBox.Show("Please select a value range for the Filter selected.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cmdCancel_Click()
             Return False
         End If
 
 
         If chkFilter4.CheckState = CheckState.Checked And (cmbFilterFrom4.Text = "" Or cmbFilterTo4.Text = "") Then
             MessageBox.Show("Please select a value range for the Filter selected.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cmdCancel_Click()
             Return False
         End If
 
