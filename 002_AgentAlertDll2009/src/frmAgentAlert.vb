@@ -58,27 +58,29 @@ Partial Public Class frmAgentAlert
 #Region "Getting form_closed position"
     Private Sub frmAgentAlert_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Dim KeyName, ValueName, Setting, SettingValue As String
+        Dim rBounds As System.Drawing.Rectangle = Me.Bounds
         If Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Then
             ' A minimized window has no useful position, so only the state is written and the
             ' bounds from the last normal close stay in place.
-            KeyName = "AL100" : ValueName = Me.Name : Setting = "State" : Call gf_SaveRegSetting(KeyName, ValueName, Setting, "2")
+            KeyName = "AL100" : ValueName = Me.Name : Setting = "State" : Call gf_SaveRegSetting(KeyName, ValueName, Setting, "0")
             Me.Name = ValueName
         Else
-            KeyName = "AL100" : ValueName = Me.Name : Setting = "Top" : SettingValue = CStr(Me.Top) : Call gf_SaveRegSetting(KeyName, ValueName, Setting, SettingValue)
+            If Me.WindowState = System.Windows.Forms.FormWindowState.Maximized Then rBounds = Me.RestoreBounds
+            KeyName = "AL100" : ValueName = Me.Name : Setting = "Top" : SettingValue = CStr(rBounds.Top) : Call gf_SaveRegSetting(KeyName, ValueName, Setting, SettingValue)
             Me.Top = CInt(SettingValue)
             Me.Name = ValueName
-            KeyName = "AL100" : ValueName = Me.Name : Setting = "Height" : SettingValue = CStr(Me.Height) : Call gf_SaveRegSetting(KeyName, ValueName, Setting, SettingValue)
+            KeyName = "AL100" : ValueName = Me.Name : Setting = "Height" : SettingValue = CStr(rBounds.Height) : Call gf_SaveRegSetting(KeyName, ValueName, Setting, SettingValue)
             Me.Height = CInt(SettingValue)
             Me.Name = ValueName
-            KeyName = "AL100" : ValueName = Me.Name : Setting = "Width" : SettingValue = CStr(Me.Width) : Call gf_SaveRegSetting(KeyName, ValueName, Setting, SettingValue)
+            KeyName = "AL100" : ValueName = Me.Name : Setting = "Width" : SettingValue = CStr(rBounds.Width) : Call gf_SaveRegSetting(KeyName, ValueName, Setting, SettingValue)
             Me.Width = CInt(SettingValue)
             Me.Name = ValueName
-            KeyName = "AL100" : ValueName = Me.Name : Setting = "Left" : SettingValue = CStr(Me.Left) : Call gf_SaveRegSetting(KeyName, ValueName, Setting, SettingValue)
+            KeyName = "AL100" : ValueName = Me.Name : Setting = "Left" : SettingValue = CStr(rBounds.Left) : Call gf_SaveRegSetting(KeyName, ValueName, Setting, SettingValue)
             Me.Left = CInt(SettingValue)
             Me.Name = ValueName
-            ' A maximized window also gets State "0", so it reopens as a normal window with the
-            ' maximized bounds.
-            KeyName = "AL100" : ValueName = Me.Name : Setting = "State" : Call gf_SaveRegSetting(KeyName, ValueName, Setting, "0")
+            ' A maximized window gets State "2" with its normal bounds, so it reopens maximized and
+            ' restores to those bounds.
+            KeyName = "AL100" : ValueName = Me.Name : Setting = "State" : Call gf_SaveRegSetting(KeyName, ValueName, Setting, IIf(Me.WindowState = System.Windows.Forms.FormWindowState.Maximized, "2", "0"))
             Me.Name = ValueName
         End If
         If Not objBQInstrumentGlobal Is Nothing Then
@@ -100,7 +102,7 @@ Partial Public Class frmAgentAlert
         Try
 
 
-            ' A stored State of "2" means the window was minimized when it closed, so it reopens
+            ' A stored State of "2" means the window was maximized when it closed, so it reopens
             ' maximized and the saved bounds are not used. With no saved settings it opens at 0,0
             ' at its minimum size.
             If gf_GetRegSetting("AL100", Me.Name, "State", "0") <> "2" Then
