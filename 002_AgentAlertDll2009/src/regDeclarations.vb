@@ -167,7 +167,7 @@ Module regDeclarations
             db = Left(db, ipos - 1)
         End If
 
-        sKeyName = "\SOFTWARE\BRINOMEX\BillQuick"
+        sKeyName = "SOFTWARE\BRINOMEX\BillQuick"
 
         lResult = RegCreateKeyEx(HKEY_CURRENT_USER, sKeyName, 0, "", REG_OPTION_NON_VOLATILE, KEY_ALL_ACCESS, 0, hKeySaved, lDisposition)
 
