@@ -115,6 +115,9 @@ Public Class clsAgentService
     ''' </summary>
     Sub tmrTC_Tick(ByVal pSender As Object, ByVal pArgs As ElapsedEventArgs)
 
+        ' A tick that arrives while a run is in progress returns at once.
+        If gi_TimerinProgress Then Exit Sub
+
         Try
             Dim li_Dif As Object
             Dim li_Monitor As Object
@@ -122,8 +125,6 @@ Public Class clsAgentService
 
             Try
 
-                ' A tick that arrives while a run is in progress returns at once.
-                If gi_TimerinProgress Then Exit Sub
                 ' A non-numeric interval is reread from the registry, and this tick is skipped;
                 ' the next tick tries again.
                 If Not IsNumeric(gs_NotifyMinutes) Then
@@ -183,12 +184,13 @@ Public Class clsAgentService
                 ' Cleared at the end of each pass so the next pass starts from False.
                 gb_AfterLoad = False
             Catch ex As Exception
-
+                WriteToEventLog(ex.Message, "", EventLogEntryType.Error, "VelroVio")
                 Exit Sub
             End Try
 
         Finally
-            ' Runs on every way out of the handler, the early returns included.
+            ' Runs on every way out of the handler past the in-progress check, the other early
+            ' returns included.
             gi_TimerinProgress = False
         End Try
     End Sub
@@ -250,7 +252,7 @@ Public Class clsAgentService
                     FirstDayOfWeek = 6
                 Case "SATURDAY"
                     FirstDayOfWeek = 7
-                Case 0, ""
+                Case "0", ""
                     FirstDayOfWeek = 2
             End Select
 
@@ -565,9 +567,10 @@ ExitTimer:
 
                 ' A code 3 row goes through the daily branch, then switches to 2 and jumps back
                 ' into the weekly branch. It is checked both ways and can add a row to each table.
-                ' bCondn is not reset on that jump.
+                ' bCondn is reset before that jump.
                 If Freq = "3" Then
                     Freq = "2"
+                    bCondn = False
                     GoTo DailyLoop
                 End If
             Loop
@@ -682,8 +685,8 @@ ExitTimer:
                         If Not IsDBNull(.Rows(liLoopCount).Item("EndDate")) Then
                             lvEndDate = .Rows(liLoopCount).Item("EndDate")
                         Else
-                            ' A missing EndDate falls back to this fixed date.
-                            lvEndDate = DateValue("1/1/2020")
+                            ' A missing EndDate means the schedule has no end.
+                            lvEndDate = Date.MaxValue
                         End If
                         'Check whether the schedule date range has expired or not.
 
@@ -1048,6 +1051,7 @@ ExitReports:
             li_NoOfSentEmails += 1
             gp_WritetoReg("NOOFTCEMAILSSENT", li_NoOfSentEmails)
         Catch ex As Exception
+            WriteToEventLog(ex.Message, "Agent Service 2009", EventLogEntryType.Error, "VelroVio")
         End Try
     End Sub
 
@@ -1131,6 +1135,7 @@ ExitReports:
                                 If lssmtp <> "" Then myNetworkCred.UserName = lssmtp
                                 lssmtp = gf_GetRegSetting("UserPassword", "")
                                 If lssmtp <> "" Then myNetworkCred.Password = DoDecrypt(lssmtp)
+                                If myNetworkCred.UserName <> "" Then myMail.Credentials = myNetworkCred
                                 myMail.Credentials.GetCredential(smtp, CInt(port), "NTLM")
 
                         End Select
@@ -1138,9 +1143,9 @@ ExitReports:
                 End If 'Check for SMTP Authentication.
 
                 lssmtp = gf_GetRegSetting("UseSSL", "")
-                ' CBool on the registry text needs "True", "False" or a number. An empty or other
-                ' value throws here, and the Catch below then logs the error and returns 0.
-                myMail.EnableSsl = CBool(lssmtp)
+                ' An empty value leaves SSL off. Otherwise CBool needs "True", "False" or a number;
+                ' other text throws here, and the Catch below then logs the error and returns 0.
+                myMail.EnableSsl = (lssmtp.Trim <> "" AndAlso CBool(lssmtp))
 
                 ' An exception on any message ends the loop. Earlier messages are already sent,
                 ' later ones are not, and the result is 0.
@@ -1560,6 +1565,7 @@ ExitReports:
                                     WriteToEventLog("The scheduled report [" & ls_RptName & "] is not able to connect to the [ " & .Rows(liContIter).Item("DBName") & " ] database.", "Agent Service 2009", EventLogEntryType.Information, "VelroVio")
                                 End If
                             Finally
+                                If lcnLocal1 IsNot Nothing Then lcnLocal1.Dispose()
                                 lcnLocal1 = Nothing
                             End Try
                         End If
