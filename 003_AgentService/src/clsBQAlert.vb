@@ -78,9 +78,9 @@ Public Class clsBQAlert
                 lsUsesCompField = (lrsParentAlert.Rows(i).Item("UsesCompField") & "")
                 lsCompFieldType = (lrsParentAlert.Rows(i).Item("CompFieldType") & "")
                 lsCompValue = (lrsParentAlert.Rows(i).Item("CompValue") & "")
-                ' Commas become dots before the type is known. "12,5" turns into 12.5 for numeric
-                ' comparisons, but string and date values lose their commas too.
-                lsCompValue = lsCompValue.Replace(",", ".")
+                ' Commas become dots only for types other than S and D. "12,5" turns into 12.5 for
+                ' numeric comparisons, while string and date values keep their commas.
+                If lsCompFieldType <> "S" AndAlso lsCompFieldType <> "D" Then lsCompValue = lsCompValue.Replace(",", ".")
                 lsCompFieldOperator = (lrsParentAlert.Rows(i).Item("CompFieldOperator") & "")
                 lsAlertName = (lrsParentAlert.Rows(i).Item("AlertName") & "")
                 pAlertDetailsID = (lrsParentAlert.Rows(i).Item("AlertDetailsID") & "")
@@ -93,12 +93,12 @@ Public Class clsBQAlert
                     lsMaxMessages = "5"
                 End If
                 lsLastScan = (lrsParentAlert.Rows(i).Item("LastAlertSentOn") & "")
+                lsDateValue = lsLastScan
                 ' An empty IgnoreLastScanDate counts as "1", so only an explicit other value makes
                 ' {LastScan} use the stored send date.
                 If lsLastScan = "" Or lsIgnoreLastScanDate = "" Or lsIgnoreLastScanDate = "1" Then
                     lsLastScan = "01/01/1900"
                 End If
-                lsDateValue = lsLastScan
                 lsLastScan = MakeUSDATE(lsLastScan)
                 lsSendCount = (lrsParentAlert.Rows(i).Item("SendCount") & "")
                 If lsSendCount = "" Then
@@ -151,10 +151,9 @@ Public Class clsBQAlert
                 lsReq_WH = lsReq_WH.Replace("{OperatorValue}", lsCompValue)
                 lsReq_WH = lsReq_WH.Replace("{LastScan}", lsLastScan)
                 ' After the placeholders are filled, lsLastScan goes back to the stored
-                ' LastAlertSentOn text without delimiters, and the daily limit below compares that
-                ' text. When the last scan is ignored or was never set, this holds 01/01/1900,
-                ' which never equals today. Every run then counts as a new day, and MaxMessages
-                ' does not limit sending.
+                ' LastAlertSentOn text without delimiters, even when {LastScan} ignored it, and the
+                ' daily limit below compares that text. When it was never set, it is empty and
+                ' the alert sends.
                 lsLastScan = lsDateValue
                 lsDateValue = Nothing
 
@@ -215,7 +214,7 @@ Public Class clsBQAlert
                 lrsData = gf_GetDataTable(lsReq_WH, cnGlobal)
 
                 ' gf_GetDataTable returns Nothing when the query fails, so a failing formula is
-                ' skipped like one with no rows, without a log entry.
+                ' skipped like one with no rows after its error is logged.
                 If lrsData IsNot Nothing AndAlso lrsData.Rows.Count > 0 Then
                     lvShouldSendAlert = True
                     If lsLastScan <> "" Then
@@ -333,6 +332,7 @@ Public Class clsBQAlert
         End If
 
         gf_ExecuteQueryAG = cmTemp.ExecuteNonQuery()
+        If Err.Number <> 0 Then WriteToEventLog(Err.Description, "Agent Service 2009", EventLogEntryType.Error, "BillQuick")
 
 
         cnAGGlobal.Close()
@@ -458,9 +458,9 @@ Public Class clsBQAlert
 
                 ' MailMessage throws on a malformed address; the handler below adds a format hint
                 ' to the log.
-                Dim message As New MailMessage(lcFromAddress, ToField, Subject, Body)
+                Using message As New MailMessage(lcFromAddress, ToField, Subject, Body)
 
-                Dim client As New SmtpClient()
+                Using client As New SmtpClient()
                 Dim SMTPSERVERNAME As String
 
                 lcFromAddress = mdlGenDeclarations.gf_GetRegSetting("EmailFrom", "")
@@ -564,16 +564,19 @@ Public Class clsBQAlert
                                 End If
 
                                 client.Credentials.GetCredential(SMTPSERVERNAME, CInt(lcPort), "NTLM")
+                                If basicAuthenticationInfo.UserName <> "" Then client.Credentials = basicAuthenticationInfo
 
                         End Select
 
                     End If
                 End If
                 [cstr] = mdlGenDeclarations.gf_GetRegSetting("UseSSL", "")
-                ' UseSSL is converted implicitly to Boolean. An empty or non-Boolean value throws
-                ' before Send, so no mail goes out.
-                client.EnableSsl = [cstr]
+                ' An empty UseSSL leaves SSL off. Other text is converted to Boolean, and a
+                ' non-Boolean value throws before Send, so no mail goes out.
+                client.EnableSsl = ([cstr] <> "" AndAlso CBool([cstr]))
                 client.Send(message)
+                End Using
+                End Using
             End If
         Catch ex As Exception
             ' The format hint is added only when the exception text contains this phrase.
@@ -681,6 +684,7 @@ Public Class clsBQAlert
                 ' Each filter sits in its own Try with an empty handler, so an error in one, such
                 ' as a non-numeric bound, still lets the following filters run.
                 If rowTemp.Item("FilterOn1") <> 0 AndAlso (rowTemp.Item("Filter1FieldName") & "") <> "" Then
+                    If rowTemp.Item("Filter1FieldType") = "N" Then fp_SqlNumber(rowTemp.Item("Filter1a")) : fp_SqlNumber(rowTemp.Item("Filter1b"))
 
                     If rowTemp.Item("Filter1IsHavingFilter") <> 0 Then
                         If rowTemp.Item("FilterAnd1") <> 0 Then
@@ -722,6 +726,7 @@ Public Class clsBQAlert
             '*
             Try
                 If rowTemp.Item("FilterOn2") <> 0 AndAlso (rowTemp.Item("Filter2FieldName") & "") <> "" Then
+                    If rowTemp.Item("Filter2FieldType") = "N" Then fp_SqlNumber(rowTemp.Item("Filter2a")) : fp_SqlNumber(rowTemp.Item("Filter2b"))
                     If rowTemp.Item("Filter2IsHavingFilter") <> 0 Then
                         If rowTemp.Item("FilterAnd2") <> 0 Then
                             sHAVINGFilter = sHAVINGFilter & " AND "
@@ -761,6 +766,7 @@ Public Class clsBQAlert
             '*
             Try
                 If rowTemp.Item("FilterOn3") <> 0 AndAlso (rowTemp.Item("Filter3FieldName") & "") <> "" Then
+                    If rowTemp.Item("Filter3FieldType") = "N" Then fp_SqlNumber(rowTemp.Item("Filter3a")) : fp_SqlNumber(rowTemp.Item("Filter3b"))
                     If rowTemp.Item("Filter3IsHavingFilter") <> 0 Then
                         If rowTemp.Item("FilterAnd3") <> 0 Then
                             sHAVINGFilter = sHAVINGFilter & " AND "
@@ -801,6 +807,7 @@ Public Class clsBQAlert
             '*
             Try
                 If rowTemp.Item("FilterOn4") <> 0 AndAlso (rowTemp.Item("Filter4FieldName") & "") <> "" Then
+                    If rowTemp.Item("Filter4FieldType") = "N" Then fp_SqlNumber(rowTemp.Item("Filter4a")) : fp_SqlNumber(rowTemp.Item("Filter4b"))
                     If rowTemp.Item("Filter4IsHavingFilter") <> 0 Then
                         If rowTemp.Item("FilterAnd4") <> 0 Then
                             sHAVINGFilter = sHAVINGFilter & " AND "
@@ -862,7 +869,7 @@ Public Class clsBQAlert
     End Function
 
     ''' <summary>
-    ''' Returns Nothing when the command or fill fails; the error is not logged.
+    ''' Returns Nothing when the command or fill fails; the error is logged.
     ''' </summary>
     Friend Shared Function gf_GetDataTable(ByVal pSQL As String, ByRef pConn As OleDb.OleDbConnection) As DataTable
 
@@ -885,7 +892,7 @@ Public Class clsBQAlert
             Return dataTable
 
         Catch ex As Exception
-
+            WriteToEventLog(ex.Message, "Agent Service 2009", EventLogEntryType.Error, "BillQuick")
         Finally
             lcTableAdapter.Dispose()
             lcTempCommand.Dispose()
