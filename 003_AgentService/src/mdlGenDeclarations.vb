@@ -81,10 +81,14 @@ Module mdlGenDeclarations
 
     Public Function gf_ExecuteQueryScalar(ByVal pString As String, Optional ByRef pCN As OleDbConnection = Nothing) As String
 
+        Dim lb_ReleaseCn As Boolean = False
         Try
             gf_ExecuteQueryScalar = ""
             If pString.Trim = "" Then Exit Function
-            If pCN Is Nothing Then gp_cnGlobal(True)
+            If pCN Is Nothing Then
+                gp_cnGlobal(True)
+                lb_ReleaseCn = True
+            End If
 
             Dim lc_command As New OleDbCommand
 
@@ -109,6 +113,8 @@ Module mdlGenDeclarations
             lc_command = Nothing
         Catch ex As Exception
             gf_ExecuteQueryScalar = Nothing
+        Finally
+            If lb_ReleaseCn Then gp_cnGlobal(False)
         End Try
     End Function
 
@@ -464,7 +470,10 @@ Module mdlGenDeclarations
 
         lc_GetValue.Dispose()
 
-        conn.Close()
+        If lb_CloseCn Then
+            gp_cnGlobal(False)
+            conn.Close()
+        End If
 
         ' return value
         Return ls_SqlString.Trim
@@ -680,7 +689,7 @@ Module mdlGenDeclarations
 
         Finally
             If lcmd_SecuritySettings IsNot Nothing Then lcmd_SecuritySettings = Nothing
-            If lcn_Agent.State <> ConnectionState.Closed Then
+            If lcn_Agent IsNot Nothing AndAlso lcn_Agent.State <> ConnectionState.Closed Then
                 lcn_Agent.Close()
             End If
 
@@ -752,7 +761,7 @@ Module mdlGenDeclarations
             If gf_GetRegSetting("UseWinAuth") <> "0" Then
                 gs_ConnectString = "Provider=SQLOLEDB;Data Source=" & gs_ServerName & ";Initial Catalog=" & gs_InitialCatalog & ";Integrated Security = SSPI;"
             Else
-                gs_ConnectString = "Provider=SQLOLEDB;Data Source=" & gs_ServerName & ";Initial Catalog=" & gs_InitialCatalog & ";User ID=VelroVioSQL;Password=admin"
+                gs_ConnectString = "Provider=SQLOLEDB;Data Source=" & gs_ServerName & ";Initial Catalog=" & gs_InitialCatalog & ";User ID=VelroVioSQL;Password=" & ls_pwd
             End If
             Return (gf_CheckVersionSQL(ls_TempDBDir, gs_ConnectString, gs_DBpwd))
 
@@ -862,7 +871,7 @@ handler:
                 cnGlobal.Close()
             End If
             cnGlobal.Dispose()
-            cnGlobal = Nothing
+            cnGlobal = New OleDbConnection
             gf_checkversion = False
             Exit Function
         Finally
