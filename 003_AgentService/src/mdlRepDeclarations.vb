@@ -136,7 +136,7 @@ Module mdlRepDeclarations
                 .Item("Use Encryption for Data") = "0"
             End With
 
-            With laConInfos(0).Attributes
+            With laConInfos(lSub).Attributes
                 If fs_ArchiveConnectString = "" Then
                     .Item("QE_DatabaseName") = dbName
                 Else
@@ -279,9 +279,8 @@ Module mdlRepDeclarations
                 cnGlobal.Open()
             End If
 
-            ' CommandBehavior.CloseConnection ties cnGlobal to this reader: closing the reader
-            ' also closes cnGlobal.
-            lReader = lCmd.ExecuteReader(CommandBehavior.CloseConnection)
+            ' Closing the reader leaves cnGlobal open for the update or insert below.
+            lReader = lCmd.ExecuteReader()
 
             If lReader.Read Then
                 lReader.Close()
@@ -500,6 +499,7 @@ Module mdlRepDeclarations
             Dim Schema As DataTable = cnGlobal.GetSchema("Tables")
             Dim Row, Col As Short
             For Row = 0 To crReportDocument.Database.Tables.Count - 1
+                li_TableFound = 0
                 For Col = 0 To Schema.Rows.Count - 1
                     If crReportDocument.Database.Tables(Row).Name = Schema.Rows(Col).Item(2) Then
                         li_TableFound = 99
@@ -508,6 +508,7 @@ Module mdlRepDeclarations
                 Next
                 ' A report whose table has no match jumps to gt_NextReport and produces no output.
                 If li_TableFound <> 99 Then
+                    crReportDocument.Close()
                     GoTo gt_NextReport
                 End If
             Next
@@ -790,9 +791,8 @@ Module mdlRepDeclarations
                 crReportDocument.PrintToPrinter(NumOfCopy, PrCollate, FromPage, ToPage)
             Case "EMAIL"
                 Dim attachfileName As String = ls_ReportFile
-                ' The PDF is written next to the report file. Replace is case-sensitive, so only a
-                ' lowercase ".rpt" becomes ".pdf".
-                attachfileName = attachfileName.Replace(".rpt", ".pdf")
+                ' The PDF is written next to the report file, with the extension changed to ".pdf".
+                attachfileName = IO.Path.ChangeExtension(attachfileName, ".pdf")
                 Dim crDiskFileDestinationOptions1 As New CrystalDecisions.Shared.DiskFileDestinationOptions
                 crDiskFileDestinationOptions1.DiskFileName = attachfileName
                 crReportDocument.ExportOptions.DestinationOptions = crDiskFileDestinationOptions1
@@ -822,6 +822,7 @@ Module mdlRepDeclarations
         ls_report = ls_report.Replace(".rpl", "")
         ls_report = ls_report.Replace("(SQL)", "")
 
+        crReportDocument.Close()
         Exit Sub
     ' Cleanup ignores its own errors, since the state of the document and the connections is
     ' unknown here.
@@ -839,7 +840,7 @@ Module mdlRepDeclarations
 
         If IsNothing(cnGlobal) = False Then
             If cnGlobal.State <> ConnectionState.Closed Then
-                ActConnect.Close()
+                cnGlobal.Close()
             End If
         End If
 
@@ -1072,7 +1073,7 @@ gt_NextReport:
             Dim temp As String = gf_GetRegSetting("Authenticate", "")
 
             ' Port, delivery method and credentials are read only when Authenticate is set and
-            ' true. A value CBool cannot parse throws, and the outer Catch swallows it with
+            ' true. A value CBool cannot parse throws, and the outer Catch logs it with
             ' nothing sent.
             If temp <> "" Then
                 If CBool(temp) Then
@@ -1136,7 +1137,7 @@ gt_NextReport:
                                 If ls_TrimUserID <> "" Then
                                     credential.Password = CStr(DoDecrypt(ls_TrimUserID))
                                 End If
-                                l_SmtpClient.Credentials.GetCredential(ls_MailServer, CInt(ls_MailPort), "NTLM")
+                                If credential.UserName <> "" Then l_SmtpClient.Credentials = credential
                         End Select
                     End If
 
@@ -1146,9 +1147,11 @@ gt_NextReport:
 
             temp = gf_GetRegSetting("UseSSL", "")
 
-            ' An empty or non-Boolean UseSSL value makes CBool throw. The outer Catch swallows it
-            ' and no mail is sent.
-            l_SmtpClient.EnableSsl = CBool(temp)
+            ' An empty UseSSL value leaves SSL off. A non-Boolean value makes CBool throw, and the
+            ' outer Catch logs it with no mail sent.
+            If temp <> "" Then
+                l_SmtpClient.EnableSsl = CBool(temp)
+            End If
 
             Try
                 l_SmtpClient.Send(l_MailMessage)
@@ -1158,6 +1161,7 @@ gt_NextReport:
                 WriteToEventLog("Email Could not be sent. " + ex.Message, "Agent Service 2009", EventLogEntryType.Information, "BillQuick")
             End Try
         Catch ex As Exception
+            WriteToEventLog("Email Could not be sent. " + ex.Message, "Agent Service 2009", EventLogEntryType.Information, "BillQuick")
         Finally
             Try
                 attachments.Dispose()
@@ -1441,12 +1445,14 @@ gt_NextReport:
                 ' CustomString accumulates across rows, so the value returned after the last row
                 ' holds the clauses from all rows.
                 For iCounter = 0 To .Rows.Count - 1
+                    Dim l_dtSet_Row As DataSet = l_dtSet_Report.Clone()
+                    l_dtSet_Row.Tables("Tab_Report").ImportRow(.Rows(iCounter))
                     ' Q1On is compared with True and the others with -1. Both match an Access
                     ' Yes/No value, because True converts to -1.
                     If .Rows(iCounter).Item("Q1On") = True Then
                         ' FirstFilled is 0 until some slot yields a clause, so only the first
                         ' clause comes back without a leading AND/OR.
-                        l_str = gf_CheckFilterStringTimer(l_dtSet_Report, 1, FirstFilled)
+                        l_str = gf_CheckFilterStringTimer(l_dtSet_Row, 1, FirstFilled)
                         If l_str <> "" Then
                             If CustomString <> "" Then
                                 CustomString = CustomString & " " & l_str
@@ -1460,7 +1466,7 @@ gt_NextReport:
                         End If
                     End If
                     If .Rows(iCounter).Item("Q2On") = -1 Then
-                        l_str = gf_CheckFilterStringTimer(l_dtSet_Report, 2, FirstFilled)
+                        l_str = gf_CheckFilterStringTimer(l_dtSet_Row, 2, FirstFilled)
                         If l_str <> "" Then
                             If CustomString <> "" Then
                                 CustomString = CustomString & " " & l_str
@@ -1471,7 +1477,7 @@ gt_NextReport:
                         End If
                     End If
                     If .Rows(iCounter).Item("Q3On") = -1 Then
-                        l_str = gf_CheckFilterStringTimer(l_dtSet_Report, 3, FirstFilled)
+                        l_str = gf_CheckFilterStringTimer(l_dtSet_Row, 3, FirstFilled)
                         If l_str <> "" Then
                             If CustomString <> "" Then
                                 CustomString = CustomString & " " & l_str
@@ -1482,7 +1488,7 @@ gt_NextReport:
                         End If
                     End If
                     If .Rows(iCounter).Item("Q4On") = -1 Then
-                        l_str = gf_CheckFilterStringTimer(l_dtSet_Report, 4, FirstFilled)
+                        l_str = gf_CheckFilterStringTimer(l_dtSet_Row, 4, FirstFilled)
                         If l_str <> "" Then
                             If CustomString <> "" Then
                                 CustomString = CustomString & " " & l_str
@@ -1493,7 +1499,7 @@ gt_NextReport:
                         End If
                     End If
                     If .Rows(iCounter).Item("Q5On") = -1 Then
-                        l_str = gf_CheckFilterStringTimer(l_dtSet_Report, 5, FirstFilled)
+                        l_str = gf_CheckFilterStringTimer(l_dtSet_Row, 5, FirstFilled)
                         If l_str <> "" Then
                             If CustomString <> "" Then
                                 CustomString = CustomString & " " & l_str
@@ -1504,7 +1510,7 @@ gt_NextReport:
                         End If
                     End If
                     If .Rows(iCounter).Item("Q6On") = -1 Then
-                        l_str = gf_CheckFilterStringTimer(l_dtSet_Report, 6, FirstFilled)
+                        l_str = gf_CheckFilterStringTimer(l_dtSet_Row, 6, FirstFilled)
                         If l_str <> "" Then
                             If CustomString <> "" Then
                                 CustomString = CustomString & " " & l_str
@@ -1636,7 +1642,7 @@ gt_NextReport:
                             ValFrom = Trim(.Rows(iCounter).Item("Q2From")) & ""
                             ValTo = Trim(.Rows(iCounter).Item("Q2To")) & ""
                             ReportRange = .Rows(iCounter).Item("Q2And")
-                            NumberFilter = .Rows(iCounter).Item("Q1RAngeOn")
+                            NumberFilter = .Rows(iCounter).Item("Q2RAngeOn")
                             If FilterReportPath <> "Select..." Then
                                 Call gp_selStaticDate(FilterReportPath, ValFrom, ValTo)
                             End If
@@ -1832,7 +1838,7 @@ gt_AttachCurrentDateRangeString:
                         If l_Str_Temp = "" Then
                             l_Str_Temp = l_Str_Temp & "("
                         End If
-                        l_Str_Temp = l_Str_Temp & ReportFieldName & " >= '" & ValFrom & " '"
+                        l_Str_Temp = l_Str_Temp & ReportFieldName & " >= " & ValFrom & " "
                         l_Str_Temp = l_Str_Temp & "AND " & ReportFieldName & " <= " & ValTo & ""
                         l_Str_Temp = l_Str_Temp & ")"
                     End If
@@ -1899,7 +1905,7 @@ gt_AttachCurrentDateRangeString:
         Dim CRReportNET As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         CRReportNET.Load(ReportFile)
 
-
+        Try
         lcrController = CRReportNET.ReportClientDocument
         ' FieldName is ByRef, so the caller's variable comes back without its braces. For example
         ' "{Client.ClientID}" becomes "Client.ClientID". Both calls in gf_CheckFilterStringTimer
@@ -1930,7 +1936,9 @@ gt_AttachCurrentDateRangeString:
             ff_CheckFilterCrystalNET = True
         End If
 
-        CRReportNET.Close()
+        Finally
+            CRReportNET.Close()
+        End Try
         CRReportNET = Nothing
     End Function
 
@@ -2132,15 +2140,15 @@ gt_AttachCurrentDateRangeString:
                     valTo = "P"
                 Else : valTo = "N"
                 End If
-            Case gs_ExpenseLog_CusLabels(0) & " " & gs_ExpenseLog_CusLabels(0) & " ID" : gf_GetReportFieldName = "{ExpenseLog.EmployeeID}"
-            Case gs_ExpenseLog_CusLabels(0) & " " & gs_ExpenseLog_CusLabels(0) & " ID" : gf_GetReportFieldName = "{ExpenseLog.ExpID}"
+            Case gs_ExpenseLog_CusLabels(0) & " " & gs_Employee_CusLabels(0) & " ID" : gf_GetReportFieldName = "{ExpenseLog.EmployeeID}"
+            Case gs_ExpenseLog_CusLabels(0) & " " & gs_ExpenseCode_CusLabels(0) & " ID" : gf_GetReportFieldName = "{ExpenseLog.ExpID}"
             Case gs_ExpenseLog_CusLabels(0) & " Flag 1"
                 pFieldType = "Boolean"
                 gf_GetReportFieldName = "{ExpenseLog.ELFlag1}"
             Case gs_ExpenseLog_CusLabels(0) & " Flag 2"
                 pFieldType = "Boolean"
                 gf_GetReportFieldName = "{ExpenseLog.ELFlag2}"
-            Case gs_ExpenseLog_CusLabels(0) & " Flag 3" : gf_GetReportFieldName = "{ExpenseLog.ELFlag3}"
+            Case gs_ExpenseLog_CusLabels(0) & " Flag 3" : pFieldType = "Boolean" : gf_GetReportFieldName = "{ExpenseLog.ELFlag3}"
             Case gs_ExpenseLog_CusLabels(0) & " Posted"
                 pFieldType = "Boolean"
                 gf_GetReportFieldName = "{ExpenseLog.ELPosted}"
@@ -2281,44 +2289,44 @@ gt_AttachCurrentDateRangeString:
             Case "Payment Method"
                 If Valfrom = "Check" Then
                     Valfrom = 1
-                ElseIf "Cash" Then
+                ElseIf Valfrom = "Cash" Then
                     Valfrom = 2
-                ElseIf "Credit" Then
+                ElseIf Valfrom = "Credit" Then
                     Valfrom = 3
-                ElseIf "Write Off" Then
+                ElseIf Valfrom = "Write Off" Then
                     Valfrom = 4
-                ElseIf "Other" Then
+                ElseIf Valfrom = "Other" Then
                     Valfrom = 5
-                ElseIf ("Debit") Then
-                    Valfrom = 5
-                ElseIf "Credit Card" Then
+                ElseIf Valfrom = "Debit" Then
+                    Valfrom = 6
+                ElseIf Valfrom = "Credit Card" Then
                     Valfrom = 7
-                ElseIf "EFT" Then
+                ElseIf Valfrom = "EFT" Then
                     Valfrom = 8
-                ElseIf "Money Order" Then
+                ElseIf Valfrom = "Money Order" Then
                     Valfrom = 9
-                ElseIf ("User Retainer") Then
+                ElseIf Valfrom = "User Retainer" Then
                     Valfrom = "A"
                 End If
                 If valTo = "Check" Then
                     valTo = 1
-                ElseIf "Cash" Then
+                ElseIf valTo = "Cash" Then
                     valTo = 2
-                ElseIf "Credit" Then
+                ElseIf valTo = "Credit" Then
                     valTo = 3
-                ElseIf "Write Off" Then
+                ElseIf valTo = "Write Off" Then
                     valTo = 4
-                ElseIf "Other" Then
+                ElseIf valTo = "Other" Then
                     valTo = 5
-                ElseIf ("Debit") Then
-                    valTo = 5
-                ElseIf "Credit Card" Then
+                ElseIf valTo = "Debit" Then
+                    valTo = 6
+                ElseIf valTo = "Credit Card" Then
                     valTo = 7
-                ElseIf "EFT" Then
+                ElseIf valTo = "EFT" Then
                     valTo = 8
-                ElseIf "Money Order" Then
+                ElseIf valTo = "Money Order" Then
                     valTo = 9
-                ElseIf ("User Retainer") Then
+                ElseIf valTo = "User Retainer" Then
                     valTo = "A"
                 End If
                 gf_GetReportFieldName = "{Payment.PayMethod}"
@@ -2441,11 +2449,9 @@ gt_AttachCurrentDateRangeString:
 
             Case "Time Expense Bill Rate"
                 gf_GetReportFieldName = "{TimeExpense.TEBillRate}"
-                pFieldType = "Boolean"
 
             Case "Time Expense Cost Rate"
                 gf_GetReportFieldName = "{TimeExpense.TECostRate}"
-                pFieldType = "Boolean"
             Case "Time Expense Reimbursable"
                 If Valfrom.ToUpper = "YES" Then
                     Valfrom = "-1"
@@ -2505,14 +2511,14 @@ gt_AttachCurrentDateRangeString:
 
             Case gs_ActivityCode_CusLabels(0) & " Active"
                 If Valfrom.ToUpper = "YES" Then
-                    Valfrom = "-1"
-                Else
                     Valfrom = "0"
+                Else
+                    Valfrom = "-1"
                 End If
                 If valTo.ToUpper = "NO" Then
-                    valTo = "0"
-                Else
                     valTo = "-1"
+                Else
+                    valTo = "0"
                 End If
 
                 gf_GetReportFieldName = "{Activity.IsInActive}"
