@@ -640,7 +640,7 @@ Public Class frmAgentMsg
                                 If smtpserver <> "" Then
                                     myCredential.Password = DoDecrypt(smtpserver)
                                 End If
-                                smtpClient.Credentials.GetCredential(server, tport, "NTLM")
+                                If myCredential.UserName <> "" Then smtpClient.Credentials = myCredential
                         End Select
 
                     End If
@@ -648,7 +648,7 @@ Public Class frmAgentMsg
 
                 End If
                 smtpserver = gf_GetRegSetting("UseSSL", "")
-                smtpClient.EnableSsl = smtpserver
+                smtpClient.EnableSsl = (smtpserver <> "" AndAlso CBool(smtpserver))
                 smtpClient.Send(mailMessage)
 
 

@@ -29,6 +29,17 @@ Public Class NoticeTests
         End Using
     End Sub
 
+    ' With no SSL choice stored yet, the notice is still sent, without SSL.
+    <Fact>
+    Public Sub EmailToolMailsWhenNoSslChoiceIsStored()
+        Using run As New ProgramRun()
+            run.MailIntoPickup()
+            gp_WritetoReg("UseSSL", "")
+            ProgramRun.ClickTool(CheckCards(run, "e1@example.com"), "kEmail")
+            Assert.Single(run.Mails())
+        End Using
+    End Sub
+
     ' Job 8: by network SMTP the notice goes to the server and port of the SMTP settings.
     <Fact>
     Public Sub EmailToolUsesSmtpServerAndPort()
