@@ -138,7 +138,7 @@ Partial Public Class frmAgent
                         ls_From = Trim(CStr(.Rows(FirstNo).Item("Q2From")))
                         ls_To = Trim(CStr(.Rows(FirstNo).Item("Q2To")))
                         AndOn = .Rows(FirstNo).Item("Q2And")
-                        Fvalue = .Rows(FirstNo).Item("Q1RAngeOn")
+                        Fvalue = .Rows(FirstNo).Item("Q2RAngeOn")
                         If ls_Table <> "Select..." Then
                             Call gp_selStaticDate(ls_Table, ls_From, ls_To)
                         End If
