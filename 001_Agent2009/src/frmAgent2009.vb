@@ -78,12 +78,12 @@ Partial Public Class frmAgent
             End If
 
             If gf_GetRegSetting("RunAtTime", "0") <> "0" Then
-                'Issue 060281 - Agent Timer runs 4 times a day - Modify min input on date picker.
+                'Agent Timer runs 4 times a day - Modify min input on date picker.
                 If System.Globalization.CultureInfo.CurrentCulture.Name = "fi-FI" Then
-                    'Issue 062513 - FI Localization
+                    'FI Localization
                     dtpRunAt.Text = gf_GetRegSetting("RunAtTime", "09:00")
                 Else
-                    'Issue 055268 - default to 9 instead of 09 leading
+                    'default to 9 instead of 09 leading
                     dtpRunAt.Text = gf_GetRegSetting("RunAtTime", "9:00 AM")
                 End If
 
@@ -202,7 +202,7 @@ Partial Public Class frmAgent
                 End If
             Catch ex As Exception
                 Try
-                    'Issue 049039 - Last Time Card Sent notification date changed to current date
+                    'Last Time Card Sent notification date changed to current date
                     'for different regional settings date is stored in different format.
                     Dim ls_splitdate() As String
                     Dim ld_newDate As Date
@@ -264,14 +264,13 @@ Partial Public Class frmAgent
 
             Me.Refresh()
             Me.Show()
-            'Issue 052826
             lo_login = New frmLogin
             ' ShowDialog is modal, so tmrTC is enabled only after the login dialog closes.
             frmLogin.ShowDialog()
             gb_Logindialogshown = True
             'Start Timer 
             tmrTC.Enabled = True
-            'Issue 062513 - FI Localization
+            'FI Localization
             If System.Globalization.CultureInfo.CurrentCulture.Name = "fi-FI" Then
                 chkDaySun.Text = "Sun"
                 chkDayMon.Text = "Maa"
@@ -282,7 +281,7 @@ Partial Public Class frmAgent
                 chkDaySat.Text = "Lau"
             End If
 
-            'Issue 062150 - Display Label for Vendor Customizable Timesheet Notification Email
+            'Display Label for Vendor Customizable Timesheet Notification Email
             'chkShowVendor is visible on Timesheet notification tab hence custom label is assigned there
             ' rather than assigining it somewhere in custom label function.
             chkShowVendor.Text = "Show " & mdlGCustomLabels.gs_Vendor_CusLabels(0)
@@ -298,7 +297,6 @@ Partial Public Class frmAgent
             ' This runs after a normal load, an early Exit Sub, or an exception.
             System.Windows.Forms.Cursor.Current = Cursors.Default
 
-            'Refer Issue#39855
             Dim ltmpService As ServiceController
             Try
                 For Each ltmpService In System.ServiceProcess.ServiceController.GetServices()
@@ -316,7 +314,6 @@ Partial Public Class frmAgent
                 ' returns without waiting for the service to finish stopping.
                 If tmpService.Status = ServiceControllerStatus.Running Then tmpService.Stop()
             End If
-            'Refer Issue#39855
             If Not objBQInstrumentGlobal Is Nothing Then
                 objBQInstrumentGlobal.StartUsageTrack(Name)
             End If
@@ -424,12 +421,11 @@ Partial Public Class frmAgent
                         gi_EndApp = -1
                     End If
                 Else
-                    'Changed for bug#6466. Error will no longer be thrown when clicking on Exit Agent Menu item.
+                    'Error will no longer be thrown when clicking on Exit Agent Menu item.
                     gi_EndApp = -1
                 End If
 
             End If
-            'Refer Issue#39855
             If Me.chkService.CheckState = CheckState.Checked And gi_EndApp = True Then
                 If Not IsNothing(tmpService) Then
                     ' WaitForStatus is given no timeout, so exit blocks until the service reports
@@ -551,7 +547,7 @@ Partial Public Class frmAgent
                             "In order to run the service, you are required to exit the application first.", "BillQuick Agent 2009", MessageBoxButtons.OK, MessageBoxIcon.Information)
             gp_WritetoReg("RunAsService", "-1")
             gp_ShowHelp(44, Me)
-            'Issue 051472 - startup service tray icon displays again when windows starts
+            'startup service tray icon displays again when windows starts
             chkStartup.CheckState = CheckState.Unchecked
         Else
             gp_WritetoReg("RunAsService", "0")
