@@ -1503,7 +1503,7 @@ Cancel:
 
                 ls_SQLCopy = "INSERT INTO ReportGroup(GroupID, GroupName)"
                 ls_SQLCopy = ls_SQLCopy & " VALUES(" & li_ReportNumber & ", '"
-                ls_SQLCopy = ls_SQLCopy & ls_Name & "')"
+                ls_SQLCopy = ls_SQLCopy & gf_CleanString(ls_Name) & "')"
 
                 cmdReport = New OleDbCommand
                 With cmdReport
@@ -1778,7 +1778,7 @@ Cancel:
                 ls_Query = ls_Query & " VALUES("
                 ls_Query = ls_Query & "" & ls_Qno & ", "
                 ls_Query = ls_Query & ls_UpdateID & ", '"
-                ls_Query = ls_Query & ls_Name & "', '"
+                ls_Query = ls_Query & gf_CleanString(ls_Name) & "', '"
                 ls_Query = ls_Query & ls_UnId & "', "
                 ls_Query = ls_Query & ls_SQLOLEDB & ", "
                 ls_Query = ls_Query & ls_ViewPreview & ", "

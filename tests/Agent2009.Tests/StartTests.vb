@@ -40,7 +40,7 @@ Public Class StartTests
             Dim older As String = run.OlderAgentDb()
             Dim oldConnect As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & older & ";Jet OLEDB:Database Password=" & gs_DBAPpwd
             ProgramRun.Exec(oldConnect, "INSERT INTO Agent (EmployeeID, Frequency) VALUES ('JDOE', 2)")
-            ProgramRun.Exec(oldConnect, "INSERT INTO Report (QueryID, QueryName, QueryReportName, DBName, Q1RangeOn, Q2RangeOn) VALUES (7, 'Weekly hours', 'Hours.rpt', '', '0', '0')")
+            ProgramRun.Exec(oldConnect, "INSERT INTO Report (QueryID, QueryName, QueryReportName, DBName, Q1RangeOn, Q2RangeOn) VALUES (7, 'Ann''s hours', 'Hours.rpt', '', '0', '0')")
             ProgramRun.Exec(oldConnect, "INSERT INTO AutoRunSettings (QueryID, Frequency, EmailTo, ActionClientGps, ActionEmaiLEmplTitle, ProcessOn) VALUES (7, 1, 'a@example.com', False, False, #1/5/2009#)")
             gp_WritetoReg(ProgramRun.MakerKey & "AG90", "NotifyMinutes", "45")
             AppPath = Path.Combine(run.Folder, "new")
@@ -50,7 +50,7 @@ Public Class StartTests
             Assert.Equal(AppPath & "\Agent.mdb", agentDir)
             Dim connect As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & agentDir & ";Jet OLEDB:Database Password=" & gs_DBAPpwd
             Assert.True(CheckAgentDB(connect))
-            Assert.Equal("Weekly hours", ProgramRun.Scalar(connect, "SELECT GroupName FROM ReportGroup WHERE GroupID = 7"))
+            Assert.Equal("Ann's hours", ProgramRun.Scalar(connect, "SELECT GroupName FROM ReportGroup WHERE GroupID = 7"))
             Assert.Equal("Hours.rpt", ProgramRun.Scalar(connect, "SELECT QueryReportName FROM Report WHERE GroupID = 7"))
             Assert.Equal("a@example.com", ProgramRun.Scalar(connect, "SELECT EmailTo FROM AutoRunSettings WHERE QueryID = 7"))
             Assert.Equal(2, CInt(ProgramRun.Scalar(connect, "SELECT Frequency FROM Agent WHERE EmployeeID = 'JDOE'")))
