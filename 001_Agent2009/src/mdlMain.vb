@@ -1981,6 +1981,7 @@ Cancel:
                 Try
                     da.Update(ds.Tables("AlertDetails"))
                 Catch ex As Exception
+                    ds.Tables("AlertDetails").Rows.Remove(dr)
                     dr = Nothing
                 End Try
 
