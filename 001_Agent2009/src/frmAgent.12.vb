@@ -257,9 +257,10 @@ write_s:                                                    'Tittle for the repo
         ' Stored dates are M/d/yyyy. Under en-AU the parts are reordered so that CDate, which
         ' parses in the current culture, reads the right day: "11/15/2004" becomes
         ' DateSerial(2004, 11, 15), shown as "15/11/2004". Under other cultures the string goes to
-        ' CDate unchanged and must already parse there. Text without three "/"-separated numbers
-        ' raises, and the function returns "" through PROC_ERR.
-        If System.Globalization.CultureInfo.CurrentCulture.Name = "en-AU" Then
+        ' CDate unchanged and must already parse there. A preset period from gp_selStaticDate is
+        ' already in the culture's form and is not reordered. Text without three "/"-separated
+        ' numbers raises, and the function returns "" through PROC_ERR.
+        If System.Globalization.CultureInfo.CurrentCulture.Name = "en-AU" AndAlso ls_Table = "Select..." Then
             l_Str_Date = ls_From.Split("/")
             l_daTE_HoLDER = DateSerial(CInt(l_Str_Date(2)), CInt(l_Str_Date(0)), CInt(l_Str_Date(1)))
             ls_From = l_daTE_HoLDER.ToShortDateString
@@ -276,7 +277,7 @@ write_s:                                                    'Tittle for the repo
         'Glogal declaration date format must be M/d/yyyy
         'Because date is ambiguous for inst. 15/11/2004
         'will give an error for Crystal
-        If System.Globalization.CultureInfo.CurrentCulture.Name = "en-AU" Then
+        If System.Globalization.CultureInfo.CurrentCulture.Name = "en-AU" AndAlso ls_Table = "Select..." Then
             l_Str_Date = ls_To.Split("/")
             l_daTE_HoLDER = DateSerial(CInt(l_Str_Date(2)), CInt(l_Str_Date(0)), CInt(l_Str_Date(1)))
             ls_To = l_daTE_HoLDER.ToShortDateString

@@ -1735,9 +1735,9 @@ gt_CrystalReport:
                     ValFrom = "01/01/1900"
                     ValTo = "01/01/2099"
                 End If
-                'we actually need date string of dd/mm/yyyy for every other region
-                'because user input is dd/mm/yyyy format
-                If System.Globalization.CultureInfo.CurrentCulture.Name = "en-AU" Then
+                ' Typed dates are stored as M/d/yyyy and are reordered for en-AU; a preset period
+                ' from gp_selStaticDate is already in the culture's own form.
+                If System.Globalization.CultureInfo.CurrentCulture.Name = "en-AU" AndAlso FilterReportPath = "Select..." Then
                     Dim dta() As String = ValFrom.Split("/")
                     Dim s As Date = DateSerial(Int32.Parse(dta(2)), Int32.Parse(dta(0)), Int32.Parse(dta(1))).ToShortDateString()
                     ValFrom = s
@@ -1751,9 +1751,8 @@ gt_CrystalReport:
                 li_Month = CType(CDate(ValFrom).Month, String)
                 li_Day = CType(CDate(ValFrom).Day, String)
 
-                'we actually need date string of dd/mm/yyyy for every other region
-                'because user input is dd/mm/yyyy format
-                If System.Globalization.CultureInfo.CurrentCulture.Name = "en-AU" Then
+                ' The same for the end date.
+                If System.Globalization.CultureInfo.CurrentCulture.Name = "en-AU" AndAlso FilterReportPath = "Select..." Then
                     Dim dta() As String = ValTo.Split("/")
                     Dim s As Date = DateSerial(Int32.Parse(dta(2)), Int32.Parse(dta(0)), Int32.Parse(dta(1))).ToShortDateString()
                     ValTo = s

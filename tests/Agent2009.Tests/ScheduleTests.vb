@@ -119,6 +119,26 @@ Public Class ScheduleTests
         End Using
     End Sub
 
+    ' Under a day/month/year culture (en-AU) a preset period keeps its days and months.
+    <Fact>
+    Public Sub PresetPeriodUnderDayMonthCultureKeepsItsDates()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Using run As New ProgramRun(), main As frmAgent = run.MainWindow()
+            run.SignedIn()
+            run.AddReportFile("Hours.rpt", "table TimeEntry: TEDate, EmployeeID")
+            run.AddSchedule("Hours.rpt", 1, Now.Date.AddDays(-1), Now.Date.AddYears(1), print:=-1)
+            ProgramRun.Exec(gs_ConnectAgent, "UPDATE Report SET Q1On = -1, Q1And = -1, Q1Field = 'Time Entry Date', Q1From = '', Q1To = '', Q1RangeType = 'Last Year', Q1RangeOn = 'False'")
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-AU")
+            Try
+                ProgramRun.Run(main, "fp_AutoReport")
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
+            Dim y As Integer = Now.Year - 1
+            Assert.Contains("Selection formula: ({TimeEntry.TEDate} >= Date(" & y & ", 1, 1) AND {TimeEntry.TEDate} <= Date(" & y & ", 12, 31))", run.Printed().Replace(vbLf, ""))
+        End Using
+    End Sub
+
     ' A report saved on a database of the SQL-server stand-in prints from that database.
     <Fact>
     Public Sub ReportOnAnSqlDatabasePrintsFromIt()

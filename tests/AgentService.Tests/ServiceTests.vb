@@ -75,6 +75,24 @@ Public Class ServiceTests
         End Using
     End Sub
 
+    ' Under a day/month/year culture (en-AU) a preset period keeps its days and months.
+    <Fact>
+    Public Sub PresetPeriodUnderDayMonthCultureKeepsItsDates()
+        m_Db.AddDailyMailedReport("Hours.rpt", "boss@example.com")
+        File.WriteAllText(Path.Combine(m_Db.Folder, "Hours.rpt"), "table TimeExpense: TEDate" & vbLf)
+        ServiceDatabases.Exec(m_Db.AgentConnect(), "UPDATE Report SET Q1On = -1, Q1And = -1, Q1Field = 'Time Expense Date', Q1From = '', Q1To = '', Q1RangeType = 'Last Year', Q1RangeOn = 'False'")
+        Assert.False(setValues())
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-AU")
+        Try
+            Call New clsAgentService().tmrTC_Tick(Nothing, Nothing)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Dim y As Integer = Now.Year - 1
+        Assert.Contains("({TimeExpense.TEDate} >= Date(" & y & ", 1, 1) AND {TimeExpense.TEDate} <= Date(" & y & ", 12, 31))", File.ReadAllText(m_Db.Mails()(0)))
+    End Sub
+
     ' Job 27: an active alert whose query finds rows (an employee without an e-mail address) is
     ' mailed to its addresses.
     <Fact>
