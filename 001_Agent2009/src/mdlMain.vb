@@ -1242,8 +1242,8 @@ Again:
         s_CurBuild = System.Diagnostics.FileVersionInfo.GetVersionInfo _
                                                         (System.Reflection.Assembly.GetExecutingAssembly.Location).FileBuildPart
 
-        If CInt(s_OnlineVersion) >= CInt(s_CurrentVersion) And CInt(s_MajorNumberOnline) >= CInt(s_CurMinor) _
-        And CInt(s_OnlineBuild) > CInt(s_CurBuild) Then
+        If New Version(CInt(s_OnlineVersion), CInt(s_MajorNumberOnline), CInt(s_OnlineBuild)) _
+        > New Version(CInt(s_CurrentVersion), CInt(s_CurMinor), CInt(s_CurBuild)) Then
             If s_ReadyIns <> "1" Then
                 mtgResponseUpdates = ""
                 If MessageOnly = False Then

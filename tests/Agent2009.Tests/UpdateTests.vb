@@ -14,14 +14,16 @@ Public Class UpdateTests
         File.WriteAllText(Path.Combine(gs_AutoUpdateFolder, "AgentUpdate.exe"), "updater " & build)
     End Sub
 
-    ' A newer version found at the start shows the notice.
-    <Fact>
-    Public Sub NewerVersionAtStartShowsTheNotice()
+    ' A newer version found at the start shows the notice, also when only its major number is higher.
+    <Theory>
+    <InlineData(1, 0, 7)>
+    <InlineData(2, 0, 0)>
+    Public Sub NewerVersionAtStartShowsTheNotice(ByVal major As Integer, ByVal minor As Integer, ByVal build As Integer)
         Using run As New ProgramRun()
-            Offer(run, 1, 0, 7)
+            Offer(run, major, minor, build)
             gp_GetUpdates(True)
             Dim notice As frmUpdate = Application.OpenForms.OfType(Of frmUpdate)().Single()
-            Assert.Contains("1.0.7", notice.txtMessage.Text)
+            Assert.Contains(major & "." & minor & "." & build, notice.txtMessage.Text)
             Assert.Contains("Faster checks", notice.txtMessage.Text)
             Assert.Equal("http://updates.example/notes.txt", notice.lblLink.Tag)
         End Using
