@@ -592,6 +592,7 @@ Continue00:
                 GoTo CombinedRoutin
 CondForFirtRun:
                 frmReports.DefInstance.txtPwd.Text = ls_UserPWD
+                ls_EncryptedPWD = DoEncrypt(ls_UserPWD)
 CombinedRoutin:
                 Dim ls_pwd As String = filetocheck
                 Dim ls_pwdFile As String = Left(ls_pwd, Len(ls_pwd) - 3) & "PWD"
