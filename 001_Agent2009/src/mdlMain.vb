@@ -607,13 +607,16 @@ CombinedRoutin:
                 cOutFile.WriteLine(ls_EncryptedPWD)
                 cOutFile.Close()
                 'Change connect string to use new database password
-                ls_ConnectStringForReports = Replace(ls_ConnectStringForReports, ls_DBPwd, ls_UserPWD)
+                ls_ConnectStringForReports = Replace(ls_ConnectStringForReports, "Password=" & ls_DBPwd, "Password=" & ls_UserPWD)
                 ls_DBPwd = ls_UserPWD
                 gs_ConnectString = ls_ConnectStringForReports
                 If ForReportOnly = False Then
                     gs_DBpwd = ls_UserPWD
                     gs_ConnectString = ls_ConnectStringForReports
                 End If
+                'Check the database again with the new password
+                gf_checkversion4 = gf_checkversion4(filetocheck, ls_ConnectStringForReports, ForReportOnly, ls_DBPwd)
+                Exit Function
 
             Else
                 Resume OutOfFunction
