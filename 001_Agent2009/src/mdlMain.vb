@@ -811,8 +811,7 @@ ErrorInConenction:
                 cnAdox.Close()
             End If
             frmSQLConnStatus.DefInstance.Close()
-            gf_CheckVersion4SQL = -1
-            Exit Function
+            GoTo REConnect
         End If
         gf_CheckVersion4SQL = False
 
