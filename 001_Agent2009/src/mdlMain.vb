@@ -878,7 +878,7 @@ OutOfFunction:
             Dim cmdTemp As New OleDbCommand(ls_StoreSQL, cnGlobal)
             cmdTemp.Parameters.AddWithValue("@ProdCode", gs_ProdCode.Substring(0, 4))
             Dim objTemp As Object = cmdTemp.ExecuteScalar()
-            ls_NewString = objTemp.ToString
+            ls_NewString = objTemp & ""
             If cmdTemp IsNot Nothing Then
                 cmdTemp.Dispose()
                 cmdTemp = Nothing

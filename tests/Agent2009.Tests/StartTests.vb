@@ -20,6 +20,20 @@ Public Class StartTests
         End Using
     End Sub
 
+    ' Without an agent user in the main database the first rule is still stored, under no employee.
+    <Fact>
+    Public Sub FirstStartWithoutAgentUserStoresTheFirstRule()
+        Using run As New ProgramRun()
+            ConAG.ConnectionString = ""
+            AppPath = Path.Combine(run.Folder, "new")
+            Directory.CreateDirectory(AppPath)
+            Assert.True(gf_CreateNewFile())
+            gp_SaveData()
+            Assert.Equal(24.0, CDbl(ProgramRun.Scalar(gs_ConnectAgent, "SELECT WeeklyGrace FROM Agent WHERE EmployeeID = ''")))
+            Assert.Equal({"New database was created successfully."}, run.Dialogs.Messages)
+        End Using
+    End Sub
+
     ' An Agent database already in the program's folder: Yes deletes it and makes a new one.
     <Fact>
     Public Sub CreatingOverAnExistingDatabaseReplacesIt()
