@@ -95,8 +95,11 @@ Public Class frmOpenDataBase
 
             gs_DataProvider = "JET"
             gs_DBDir = Trim(gf_OpenFile(1, windir, "Open BillQuick Agent Database"))
-            If gs_DBDir = "" Then Exit Sub
-            gs_DataProvider = "SQL"
+            If gs_DBDir = "" Then
+                gs_DataProvider = gs_currentdbtype
+                gs_DBDir = gs_currentdb
+                Exit Sub
+            End If
             If gf_CheckValidDB(gs_DBDir, False, "") Then
 
                 If gf_UserLog(gs_TempUserID, "LOGOFF") Then
