@@ -2,11 +2,14 @@ Imports Agent2009
 
 Public Class StartTests
     ' First start: no Agent database yet; the start creates it beside the program and stores the
-    ' first time-card rule for the main database's agent user (gp_SaveData).
-    <Fact>
-    Public Sub FirstStartCreatesTheAgentDatabaseWithTheFirstRule()
+    ' first time-card rule for the main database's agent user (gp_SaveData), or under no employee
+    ' when the main database has no agent user.
+    <Theory>
+    <InlineData("JDOE")>
+    <InlineData("")>
+    Public Sub FirstStartCreatesTheAgentDatabaseWithTheFirstRule(ByVal agentUser As String)
         Using run As New ProgramRun()
-            ProgramRun.Exec(run.MainConnect(), "INSERT INTO WebUsers (EmployeeID, Misc1) VALUES ('JDOE', 'AG09E')")
+            If agentUser <> "" Then ProgramRun.Exec(run.MainConnect(), "INSERT INTO WebUsers (EmployeeID, Misc1) VALUES (?, 'AG09E')", agentUser)
             ' No Agent database is known yet, so the Agent connection has no connection string.
             ConAG.ConnectionString = ""
             AppPath = Path.Combine(run.Folder, "new")
@@ -15,21 +18,7 @@ Public Class StartTests
             gp_SaveData()
             Assert.Equal(AppPath & "\Agent.mdb", gs_AgentDir)
             Assert.True(CheckAgentDB(gs_ConnectAgent))
-            Assert.Equal(24.0, CDbl(ProgramRun.Scalar(gs_ConnectAgent, "SELECT WeeklyGrace FROM Agent WHERE EmployeeID = 'JDOE'")))
-            Assert.Equal({"New database was created successfully."}, run.Dialogs.Messages)
-        End Using
-    End Sub
-
-    ' Without an agent user in the main database the first rule is still stored, under no employee.
-    <Fact>
-    Public Sub FirstStartWithoutAgentUserStoresTheFirstRule()
-        Using run As New ProgramRun()
-            ConAG.ConnectionString = ""
-            AppPath = Path.Combine(run.Folder, "new")
-            Directory.CreateDirectory(AppPath)
-            Assert.True(gf_CreateNewFile())
-            gp_SaveData()
-            Assert.Equal(24.0, CDbl(ProgramRun.Scalar(gs_ConnectAgent, "SELECT WeeklyGrace FROM Agent WHERE EmployeeID = ''")))
+            Assert.Equal(24.0, CDbl(ProgramRun.Scalar(gs_ConnectAgent, "SELECT WeeklyGrace FROM Agent WHERE EmployeeID = ?", agentUser)))
             Assert.Equal({"New database was created successfully."}, run.Dialogs.Messages)
         End Using
     End Sub
